@@ -1,0 +1,56 @@
+Partial Public Class frmDataInput
+    Inherits System.Windows.Forms.Form
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+    ''' <summary>
+    ''' Checks the page-one counts in a fixed order and shows only the first failing check. The
+    ''' allowed ranges are spreads 1-5, shot points 1-7, geophones 1-48 and layers 1-5.
+    ''' </summary>
+    Private Sub ReadPage1(ByVal Ret As Integer)
+        Dim Message As String
+        Ret = 0
+        ' Val reads only the leading number, so blank or non-numeric text gives 0 and falls into
+        ' an invalid branch, while a fraction such as 2.5 passes.
+        If Val(editnSprds.Text) > 5 Then
+            Message = "Number of spreads exceeds MAXIMUM allowed."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editnSprds.Text) < 1 Then
+            Message = "An invalid number of spreads has been entered."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editMaxShts.Text) > 7 Then
+            Message = "Number of shot points exceeds MAXIMUM allowed."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editMaxShts.Text) < 1 Then
+            Message = "An invalid number of shot points has been entered."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editMaxPhns.Text) > 48 Then
+            Message = "Number of geophones exceeds MAXIMUM allowed."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editMaxPhns.Text) < 1 Then
+            Message = "An invalid number of geophones has been entered."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editnLay.Text) > 5 Then
+            Message = "Number of layers exceeds MAXIMUM allowed."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        ElseIf Val(editnLay.Text) < 1 Then
+            Message = "An invalid number of layers has been entered."
+            MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
+            Ret = 1
+        End If
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
+
+
+End Class

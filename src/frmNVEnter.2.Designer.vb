@@ -1,0 +1,4 @@
+Partial Class frmNVEnter
+    Inherits System.Windows.Forms.Form
+
+End Class
