@@ -1481,4 +1481,18 @@ Partial Public Class frmDataInput
         End If
     End Sub
 
+    ''' <summary>
+    ''' Shows the controls of spreads 1 to n on their tabs and hides those of the other spreads.
+    ''' Tab page k + 1 holds only spread k's controls. An n outside 1 to 5 changes nothing.
+    ''' </summary>
+    Private Sub ResetSpreadControls(ByVal n As Integer)
+        Dim k As Integer
+        Dim ctl As System.Windows.Forms.Control
+        If n < 1 Or n > MAXSPREADS Then Exit Sub
+        For k = 1 To MAXSPREADS
+            For Each ctl In tabInput.TabPages(k).Controls
+                ctl.Visible = (k <= n)
+            Next
+        Next
+    End Sub
 End Class

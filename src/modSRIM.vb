@@ -205,4 +205,40 @@ Module modSRIM
     Public Tmp_Ovva(,) As Single
     Public Tmp_Ovha(,) As Single
 
+    ''' <summary>
+    ''' Sizes a spread's geophone grid: one row per geophone and 3 + 2 x shots columns, Elev, X and
+    ''' Y, then an arrival time and a layer column for each shot, in the order the forms fill them.
+    ''' </summary>
+    Public Sub SetSpreadSheetRowsCols(ByVal grid As FarPoint.Win.Spread.FpSpread, ByVal shots As Integer, ByVal phones As Integer)
+        Dim col As Integer
+        With grid.Sheets(0)
+            .ColumnCount = 3 + 2 * shots
+            .RowCount = phones
+            For col = 0 To .ColumnCount - 1
+                .Columns(col).Label = GeoColumnLabel(col)
+            Next
+        End With
+    End Sub
+
+    Public Sub SetSpreadSheetRowsCols(ByVal grid As AxFPSpreadADO.AxfpSpread, ByVal shots As Integer, ByVal phones As Integer)
+        Dim col As Integer
+        grid.MaxCols = 3 + 2 * shots
+        grid.MaxRows = phones
+        grid.Row = 0
+        For col = 1 To grid.MaxCols
+            grid.Col = col
+            grid.Text = GeoColumnLabel(col - 1)
+        Next
+    End Sub
+
+    ''' <summary>Heading of geophone grid column col, counted from 0: Elev, X, Y, Time 1, Lay 1, Time 2 ...</summary>
+    Private Function GeoColumnLabel(ByVal col As Integer) As String
+        Select Case col
+            Case 0 : Return "Elev"
+            Case 1 : Return "X"
+            Case 2 : Return "Y"
+        End Select
+        If col Mod 2 = 1 Then Return "Time " & CStr((col - 1) \ 2) Else Return "Lay " & CStr((col - 2) \ 2)
+    End Function
+
 End Module
