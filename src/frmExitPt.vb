@@ -103,14 +103,14 @@ Public Class frmExitPt
             Exit Sub
         End If
 
-        ' ExitPt carries the print choice in its sign: brief stores nexit as is, full stores it
-        ' negated. For example, one ray-tracing pass (4) with full printout gives -4.
+        ' ExitPt carries the print choice in its sign, as SIP reads it: full stores nexit as is,
+        ' brief stores it negated. For example, one ray-tracing pass (4) with brief printout gives -4.
         If nprnt = 0 Then
-            ExitPt = nexit
+            ExitPt = -nexit
         End If
 
         If nprnt = 1 Then
-            ExitPt = -nexit
+            ExitPt = nexit
         End If
 
         Me.Close()

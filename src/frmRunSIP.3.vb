@@ -72,6 +72,7 @@ Partial Public Class frmRunSIP
 		icoln = ":"
 		iques = "?"
 		ix = "x"
+		ibee = "b"
 		il(1) = "1"
 		il(2) = "2"
 		il(3) = "3"

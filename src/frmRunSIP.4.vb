@@ -808,4 +808,136 @@ loop1:
             Exit Sub
         End If
     End Sub
+
+    ''' <summary>
+    ''' Velocity of layer L from the slopes of each shot's arrivals: for every spread, shot and
+    ''' side (geophones kr to kn right of the shot, 1 to kl left of it, as admig walks them), regres
+    ''' fits the layer-L times against the distances d. vreg(L) is the velocity (ft/ms) of the
+    ''' mean slope weighted by points and preg(L) the number of points, both 0 when no side has
+    ''' two points or more. nprint = 0 lists each side's fit.
+    ''' </summary>
+    Private Sub regv(ByVal L As Integer, ByVal nprint As Integer)
+        Dim i, k, m, side, ka, kb, k1, k2 As Integer
+        Dim vs, ts, ps, ssum As Single
+
+        vreg(L) = 0 : preg(L) = 0 : ssum = 0
+        If nprint = 0 Then
+            PrintLine(2)
+            PrintLine(2, " Layer " & L.ToString & " velocity from the arrivals of each shot")
+            PrintLine(2, "  Spread   sp  side   points  velocity")
+            PrintLine(2, "  ------   --  -----  ------  --------")
+        End If
+        For m = 1 To nnSprds
+            For i = 1 To nnShts(m)
+                For side = 1 To 2
+                    If side = 1 Then
+                        ka = kr(i, m) : kb = nnPhns(m)
+                    Else
+                        ka = 1 : kb = kl(i, m)
+                    End If
+                    kends(L, m, i, ka, kb, k1, k2)
+                    If k1 = 0 Then Continue For
+                    For k = k1 To k2
+                        dsg(k) = Math.Abs(d(k, i, m))
+                    Next k
+                    regres(k1, k2, i, m, L, vs, ts, ps, 0.0F)
+                    If ps < 2 Or vs <= 0 Then Continue For
+                    ssum = ssum + ps / vs
+                    preg(L) = preg(L) + ps
+                    If nprint = 0 Then PrintLine(2, Tab(5), nSprdSym(m), Tab(12), nShtSym(i, m), Tab(16), IIf(side = 1, "right", "left"), Tab(23), ps.ToString("##0").PadLeft(6), Tab(31), (vs * 1000).ToString("#####0.").PadLeft(8))
+                Next side
+            Next i
+        Next m
+        If preg(L) > 0 Then vreg(L) = preg(L) / ssum
+    End Sub
+
+    ''' <summary>
+    ''' Velocity of layer L from reversed pairs of shots: over the geophones between a shot and a
+    ''' shot to its right that both record layer L, the difference of their times against the
+    ''' difference of their distances has the slope 1 / velocity, the geophone delays cancelling.
+    ''' vhob(L) is the velocity (ft/ms) of the mean slope weighted by points and phob(L) the number
+    ''' of points, both 0 when no pair has two points or more. nprint = 0 lists each pair's fit.
+    ''' </summary>
+    Private Sub hobv(ByVal L As Integer, ByVal nprint As Integer)
+        Dim i, j, k, m, k1, k2 As Integer
+        Dim n, sumA, sumB, xav, tav, dev, s, ssum As Single
+        Dim dx(nnps), dt(nnps) As Single
+
+        vhob(L) = 0 : phob(L) = 0 : ssum = 0
+        If nprint = 0 Then
+            PrintLine(2)
+            PrintLine(2, " Layer " & L.ToString & " velocity from reversed shot pairs")
+            PrintLine(2, "  Spread   sp  sp   points  velocity")
+            PrintLine(2, "  ------   --  --   ------  --------")
+        End If
+        For m = 1 To nnSprds
+            For i = 1 To nnShts(m)
+                For j = 1 To nnShts(m)
+                    If xsp(j, m) <= xsp(i, m) Or kr(i, m) = 0 Or kl(j, m) = 0 Then Continue For
+                    kends(L, m, i, kr(i, m), kl(j, m), k1, k2)
+                    If k1 = 0 Then Continue For
+                    n = 0 : sumA = 0 : sumB = 0
+                    For k = k1 To k2
+                        If lg(k, i, m) = L And lg(k, j, m) = L Then
+                            dx(k) = Math.Abs(d(k, i, m)) - Math.Abs(d(k, j, m))
+                            dt(k) = ta(k, i, m) - ta(k, j, m)
+                            sumA = sumA + dx(k)
+                            sumB = sumB + dt(k)
+                            n = n + 1
+                        End If
+                    Next k
+                    If n < 2 Then Continue For
+                    xav = sumA / n
+                    tav = sumB / n
+                    sumA = 0 : sumB = 0
+                    For k = k1 To k2
+                        If lg(k, i, m) = L And lg(k, j, m) = L Then
+                            dev = dx(k) - xav
+                            sumA = sumA + dev * dt(k)
+                            sumB = sumB + dev ^ 2
+                        End If
+                    Next k
+                    If sumB = 0 Or sumA <= 0 Then Continue For
+                    s = sumA / sumB
+                    ssum = ssum + n * s
+                    phob(L) = phob(L) + n
+                    If nprint = 0 Then PrintLine(2, Tab(5), nSprdSym(m), Tab(12), nShtSym(i, m), Tab(16), nShtSym(j, m), Tab(21), n.ToString("##0").PadLeft(6), Tab(29), (1000 / s).ToString("#####0.").PadLeft(8))
+                Next j
+            Next i
+        Next m
+        If phob(L) > 0 Then vhob(L) = phob(L) / ssum
+    End Sub
+
+    ''' <summary>
+    ''' Ties the layer-L times of shot j to those of shot jr beside it (spread m): over the
+    ''' geophones that shot j records on layer L (w to y) and shot jr on its own side (ka to kb)
+    ''' both on layer L, the mean difference of their times is taken from every layer-L time of
+    ''' shot j in tr, so that shot j's arrivals continue shot jr's. side 1 ties over the geophones
+    ''' right of the shots, side 2 over those left of them. r counts the layers tied for this pair.
+    ''' </summary>
+    Private Sub tie(ByVal L As Integer, ByVal m As Integer, ByVal jr As Integer, ByVal j As Integer, ByVal w As Integer, ByVal y As Integer, ByVal ka As Integer, ByVal kb As Integer, ByVal kn As Integer, ByVal side As Integer, ByRef r As Integer)
+        Dim k, n As Integer
+        Dim dt As Single
+
+        n = 0 : dt = 0
+        For k = Math.Max(w, ka) To Math.Min(Math.Min(y, kb), kn)
+            If lg(k, j, m) = L And lg(k, jr, m) = L Then
+                dt = dt + tr(k, j, m) - tr(k, jr, m)
+                n = n + 1
+            End If
+        Next k
+        If n = 0 Then Exit Sub
+        dt = dt / n
+        For k = w To y
+            If lg(k, j, m) = L Then tr(k, j, m) = tr(k, j, m) - dt
+        Next k
+        If nixit = 0 Then
+            If r = 0 Then
+                PrintLine(2)
+                PrintLine(2, " Spread " & nSprdSym(m) & "  sp " & nShtSym(j, m) & " times tied to sp " & nShtSym(jr, m) & IIf(side = 1, " (geophones right)", " (geophones left)"))
+            End If
+            PrintLine(2, "   layer " & L.ToString & ": shift " & (-dt).ToString("####0.0").PadLeft(7) & " ms over " & n.ToString & " geophones")
+        End If
+        r = r + 1
+    End Sub
 End Class

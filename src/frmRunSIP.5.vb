@@ -1051,4 +1051,50 @@ Partial Public Class frmRunSIP
         begin = "y"
     End Sub
 
+    ''' <summary>
+    ''' Least squares line through the distance and time pairs dsg(k), ta(k, j, m) of geophones
+    ''' k1 to k2 whose arrival is on layer L, as the inline fit in Part3 does for a tied group. v
+    ''' is the velocity (1 / slope), t half the line's time at distance x (the delay at one end;
+    ''' the callers pass 0, the intercept) and pt the number of pairs. A single pair takes its
+    ''' slope from vha. No pairs, or pairs all at one distance, give pt = 0 and leave v and t.
+    ''' </summary>
+    Private Sub regres(ByVal k1 As Integer, ByVal k2 As Integer, ByVal j As Integer, ByVal m As Integer, ByVal L As Integer, ByRef v As Single, ByRef t As Single, ByRef pt As Single, ByVal x As Single)
+        Dim k As Integer
+        Dim n, sumA, sumB, xav, tav, dev As Single
+
+        n = 0 : sumA = 0 : sumB = 0
+        If k1 <> 0 Then
+            For k = k1 To k2
+                If lg(k, j, m) = L Then
+                    sumA = sumA + dsg(k)
+                    sumB = sumB + ta(k, j, m)
+                    n = n + 1
+                End If
+            Next k
+        End If
+        pt = n
+        If n = 0 Then Exit Sub
+        If n = 1 Then
+            v = vha(m, L)
+            t = (sumB - (sumA - x) / v) / 2.0
+            Exit Sub
+        End If
+        xav = sumA / n
+        tav = sumB / n
+        sumA = 0 : sumB = 0
+        For k = k1 To k2
+            If lg(k, j, m) = L Then
+                dev = dsg(k) - xav
+                sumA = sumA + dev * ta(k, j, m)
+                sumB = sumB + dev ^ 2
+            End If
+        Next k
+        If sumB = 0 Then
+            pt = 0
+            Exit Sub
+        End If
+        v = sumB / sumA
+        t = (tav + (x - xav) * sumA / sumB) / 2.0
+    End Sub
+
 End Class

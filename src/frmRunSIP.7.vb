@@ -733,4 +733,21 @@ Partial Public Class frmRunSIP
 		' 
 		Return 
 	End Sub
+	
+	''' <summary>
+	''' Puts the symbol isym into the row arrays of the elevation plot at the column for elevation
+	''' elev, left edge rdmd, as the row loop maps an elevation to i1 and lspt: ip at full width
+	''' (1 to 103), it at half width (1 to 53), clamped to the edges.
+	''' </summary>
+	Private Sub setip(ByVal elev As Single, ByVal rdmd As Single, ByVal isym As String)
+		Dim iw, ie As Integer
+		iw = CInt(2.0# + Int((elev - rdmd) / escale + 0.5))
+		ie = CInt((iw - 2) / 2.0# + 2.0#)
+		If iw <= 0 Then iw = 1
+		If ie <= 0 Then ie = 1
+		If iw > 103 Then iw = 103
+		If ie > 53 Then ie = 53
+		ip(iw) = isym
+		it(ie) = isym
+	End Sub
 End Class

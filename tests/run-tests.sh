@@ -7,9 +7,10 @@ dotnet build SRIM.Tests.vbproj -c Release -nologo -v q || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" bin/Release/net48/SRIM.Tests.dll -parallel none -noshadow "$@" | tee /tmp/srim-tests.log
+log=$(mktemp)
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" bin/Release/net48/SRIM.Tests.dll -parallel none -noshadow "$@" | tee "$log"
 status=${PIPESTATUS[0]}
-summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' /tmp/srim-tests.log | tail -1)
+summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' "$log" | tail -1)
 total=$(echo "$summary" | sed -E 's/Total: ([0-9]+).*/\1/')
 failed=$(echo "$summary" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+)/\1 + \2/')
 failed=$(( ${failed:-1} ))
