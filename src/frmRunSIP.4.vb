@@ -812,15 +812,18 @@ loop1:
     ''' <summary>
     ''' Velocity of layer L from the slopes of each shot's arrivals: for every spread, shot and
     ''' side (geophones kr to kn right of the shot, 1 to kl left of it, as admig walks them), regres
-    ''' fits the layer-L times against the distances d. vreg(L) is the velocity (ft/ms) of the
-    ''' mean slope weighted by points and preg(L) the number of points, both 0 when no side has
-    ''' two points or more. nprint = 0 lists each side's fit.
+    ''' fits the layer-L times against the distances d. The slopes are averaged, weighted by
+    ''' points, for each side; vreg(L) is the velocity (ft/ms) of the mean of the two sides' slopes,
+    ''' so that up-dip and down-dip shots count alike, or of the one side that has any. preg(L) is
+    ''' the number of points; both are 0 when no side has two points or more. nprint = 0 lists
+    ''' each side's fit.
     ''' </summary>
     Private Sub regv(ByVal L As Integer, ByVal nprint As Integer)
         Dim i, k, m, side, ka, kb, k1, k2 As Integer
-        Dim vs, ts, ps, ssum As Single
+        Dim vs, ts, ps As Single
+        Dim ssum(2), np(2) As Single
 
-        vreg(L) = 0 : preg(L) = 0 : ssum = 0
+        vreg(L) = 0 : preg(L) = 0
         If nprint = 0 Then
             PrintLine(2)
             PrintLine(2, " Layer " & L.ToString & " velocity from the arrivals of each shot")
@@ -842,13 +845,18 @@ loop1:
                     Next k
                     regres(k1, k2, i, m, L, vs, ts, ps, 0.0F)
                     If ps < 2 Or vs <= 0 Then Continue For
-                    ssum = ssum + ps / vs
-                    preg(L) = preg(L) + ps
+                    ssum(side) = ssum(side) + ps / vs
+                    np(side) = np(side) + ps
                     If nprint = 0 Then PrintLine(2, Tab(5), nSprdSym(m), Tab(12), nShtSym(i, m), Tab(16), IIf(side = 1, "right", "left"), Tab(23), ps.ToString("##0").PadLeft(6), Tab(31), (vs * 1000).ToString("#####0.").PadLeft(8))
                 Next side
             Next i
         Next m
-        If preg(L) > 0 Then vreg(L) = preg(L) / ssum
+        preg(L) = np(1) + np(2)
+        If np(1) > 0 And np(2) > 0 Then
+            vreg(L) = 2 / (ssum(1) / np(1) + ssum(2) / np(2))
+        ElseIf preg(L) > 0 Then
+            vreg(L) = preg(L) / (ssum(1) + ssum(2))
+        End If
     End Sub
 
     ''' <summary>

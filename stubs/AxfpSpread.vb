@@ -61,7 +61,7 @@ Namespace AxFPSpreadADO
         End Property
 
         ''' <summary>The text at the cursor (Col, Row); at Row 0 the column heading. The grid grows to hold it.</summary>
-        Public Property Text As String
+        Public Shadows Property Text As String
             Get
                 If Col < 1 OrElse Col > MaxCols OrElse Row > MaxRows Then Return ""
                 If Row < 1 Then Return mGrid.Columns(Col - 1).HeaderText
