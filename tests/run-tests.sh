@@ -8,7 +8,9 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export MONO_IOMAP=all
 log=$(mktemp)
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" bin/Release/net48/SRIM.Tests.dll -parallel none -noshadow "$@" | tee "$log"
+# A window manager, as on a desktop: without one, Mono raises no Activated events.
+xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & sleep 1; mono "$0" "$@"' \
+    "$runner" bin/Release/net48/SRIM.Tests.dll -parallel none -noshadow "$@" | tee "$log"
 status=${PIPESTATUS[0]}
 summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' "$log" | tail -1)
 total=$(echo "$summary" | sed -E 's/Total: ([0-9]+).*/\1/')
