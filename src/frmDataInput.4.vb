@@ -52,5 +52,25 @@ Partial Public Class frmDataInput
         Me.Close()
     End Sub
 
+    Private Sub cmdOpenGrids_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+      Handles cmdOpenGrids1.Click, cmdOpenGrids2.Click, cmdOpenGrids3.Click, cmdOpenGrids4.Click, cmdOpenGrids5.Click
+        frmInput.OpenGrids(Me, sender)
+        ResetSpreadControls(Val(editnSprds.Text))
+    End Sub
+
+    Private Sub Caption_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
+      Handles lblProjTitle.MouseDown, lblnSprds.MouseDown, lblMaxShts.MouseDown, editMaxShts.MouseDown, lblMaxPhns.MouseDown, _
+      lblnLay.MouseDown, lblNV.MouseDown, lblExit.MouseDown, lbliPlot.MouseDown, chkXtrue.MouseDown, _
+      lbledat1.MouseDown, lblxdat1.MouseDown, lbledat2.MouseDown, lblxdat2.MouseDown, lblSlope.MouseDown, lblIntcpt.MouseDown, _
+      lblSlimit.MouseDown, lblTlimit.MouseDown, lblescale.MouseDown, lblxscale.MouseDown, lbltscale.MouseDown, _
+      lblitrace.MouseDown, lblOTAdj.MouseDown, lblidip.MouseDown, _
+      lblSprdSym1.MouseDown, lblnShts1.MouseDown, lblnPhns1.MouseDown, lblXshft1.MouseDown, _
+      lblSprdSym2.MouseDown, lblnShts2.MouseDown, lblnPhns2.MouseDown, lblXshft2.MouseDown, _
+      lblSprdSym3.MouseDown, lblnShts3.MouseDown, lblnPhns3.MouseDown, lblXshft3.MouseDown, _
+      lblSprdSym4.MouseDown, lblnShts4.MouseDown, lblnPhns4.MouseDown, lblXshft4.MouseDown, _
+      lblSprdSym5.MouseDown, lblnShts5.MouseDown, lblnPhns5.MouseDown, lblXshft5.MouseDown
+        frmInput.FieldHelp(sender, e)
+    End Sub
+
 
 End Class

@@ -1345,6 +1345,10 @@ Partial Public Class frmInput
                         End With
                 End Select
             End With
+            ' The filled shot grids get their column headings too.
+            For i = 1 To nSprds
+                OpenGrids(Me, tabInput.TabPages(i).Controls("cmdOpenGrids" & i))
+            Next
             ' Called once, after the tables of all nSprds spreads have been filled; it also runs
             ' when nSprds matched no case above.
             ResetSpreadControls(nSprds)
@@ -1364,5 +1368,152 @@ Partial Public Class frmInput
                 ctl.Visible = (k <= n)
             Next
         Next
+    End Sub
+
+    ''' <summary>
+    ''' The tabs of the spreads entered on the General tab show their controls, the others hide.
+    ''' </summary>
+    Private Sub frmInput_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        ResetSpreadControls(Val(editnSprds.Text))
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub cmdOpenGrids_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+      Handles cmdOpenGrids1.Click, cmdOpenGrids2.Click, cmdOpenGrids3.Click, cmdOpenGrids4.Click, cmdOpenGrids5.Click
+        OpenGrids(Me, sender)
+        ResetSpreadControls(Val(editnSprds.Text))
+    End Sub
+
+    ''' <summary>
+    ''' Activate Data Entry Spreadsheets of spread K, on this form or on frmDataInput: sizes the shot
+    ''' grid (one row per shot point, the nine columns that Accept reads) and the geophone grid from
+    ''' the spread's shot and geophone counts, heads their columns and enables both.
+    ''' </summary>
+    Friend Shared Sub OpenGrids(ByVal frm As Form, ByVal cmdOpenGridsK As Control)
+        Dim K As String = VB.Right(cmdOpenGridsK.Name, 1)
+        Dim Shot As Object = frm.Controls.Find("sprdShot" & K, True)(0)
+        Dim Geo As Object = frm.Controls.Find("sprdGeo" & K, True)(0)
+        Dim nShot As Integer = Val(frm.Controls.Find("editnShts" & K, True)(0).Text)
+        Dim nPhn As Integer = Val(frm.Controls.Find("editnPhns" & K, True)(0).Text)
+        Dim ShotLabels() As String = {"Symbol", "Type", "Elev", "X", "Y", "Z", "Uphole", "Time Adj", "Code"}
+        Dim col As Integer
+        If TypeOf Shot Is FarPoint.Win.Spread.FpSpread Then
+            SetSpreadSheetRowsCols(DirectCast(Geo, FarPoint.Win.Spread.FpSpread), nShot, nPhn)
+            With DirectCast(Shot, FarPoint.Win.Spread.FpSpread).Sheets(0)
+                .ColumnCount = ShotLabels.Length
+                .RowCount = nShot
+                For col = 0 To .ColumnCount - 1
+                    .Columns(col).Label = ShotLabels(col)
+                Next
+            End With
+        Else
+            SetSpreadSheetRowsCols(DirectCast(Geo, AxFPSpreadADO.AxfpSpread), nShot, nPhn)
+            Shot.MaxCols = ShotLabels.Length
+            Shot.MaxRows = nShot
+            Shot.Row = 0
+            For col = 1 To Shot.MaxCols
+                Shot.Col = col
+                Shot.Text = ShotLabels(col - 1)
+            Next
+        End If
+        Shot.Enabled = True
+        Geo.Enabled = True
+    End Sub
+
+    Private Sub Caption_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
+      Handles lblProjTitle.MouseDown, lblnSprds.MouseDown, lblMaxShts.MouseDown, editMaxShts.MouseDown, lblMaxPhns.MouseDown, _
+      lblnLay.MouseDown, lblNV.MouseDown, lblExit.MouseDown, lbliPlot.MouseDown, chkXtrue.MouseDown, _
+      lbledat1.MouseDown, lblxdat1.MouseDown, lbledat2.MouseDown, lblxdat2.MouseDown, lblSlope.MouseDown, lblIntcpt.MouseDown, _
+      lblSlimit.MouseDown, lblTlimit.MouseDown, lblescale.MouseDown, lblxscale.MouseDown, lbltscale.MouseDown, _
+      lblitrace.MouseDown, lblOTAdj.MouseDown, lblidip.MouseDown, _
+      lblSprdSym1.MouseDown, lblnShts1.MouseDown, lblnPhns1.MouseDown, lblXshft1.MouseDown, _
+      lblSprdSym2.MouseDown, lblnShts2.MouseDown, lblnPhns2.MouseDown, lblXshft2.MouseDown, _
+      lblSprdSym3.MouseDown, lblnShts3.MouseDown, lblnPhns3.MouseDown, lblXshft3.MouseDown, _
+      lblSprdSym4.MouseDown, lblnShts4.MouseDown, lblnPhns4.MouseDown, lblXshft4.MouseDown, _
+      lblSprdSym5.MouseDown, lblnShts5.MouseDown, lblnPhns5.MouseDown, lblXshft5.MouseDown
+        FieldHelp(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' A right click on an entry box caption, on this form or on frmDataInput, shows what the field
+    ''' holds and the values Accept allows. The five spread tabs share their texts, and so do the two
+    ''' datum points, so the number that ends a caption's name is dropped.
+    ''' </summary>
+    Friend Shared Sub FieldHelp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Dim Msg As String
+        If e.Button <> MouseButtons.Right Then Exit Sub
+        Select Case CStr(sender.Name).TrimEnd("12345".ToCharArray())
+            Case "lblProjTitle"
+                Msg = "Title of the project, printed on the plots and the listing."
+            Case "lblnSprds"
+                Msg = "Number of spreads, 1 to 5. Each spread is entered on its own tab."
+            Case "lblMaxShts", "editMaxShts"
+                Msg = "Largest number of shot points in any spread, 1 to 7."
+            Case "lblMaxPhns"
+                Msg = "Largest number of geophones in any spread, 1 to 48."
+            Case "lblnLay"
+                Msg = "Number of layers, the same for all spreads, 1 to 5."
+            Case "lblNV"
+                Msg = "Number of velocity override records, 0 up to the number of layers: at most one per layer. " & _
+                      "With 1 or more, Accept asks for the layer and the vertical and horizontal velocities of each spread."
+            Case "lblExit"
+                Msg = "Where the program stops, -6 to 6:" & vbCrLf & _
+                      "0 draws a time-distance graph of raw field data" & vbCrLf & _
+                      "1 applies terrain corrections to field data before drawing it" & vbCrLf & _
+                      "2 draws it with the near surface layer stripped away" & vbCrLf & _
+                      "3 terminates after the delay-time procedure" & vbCrLf & _
+                      "4 and 5 terminate after one and two ray-tracing iterations" & vbCrLf & _
+                      "6 runs to completion." & vbCrLf & _
+                      "A negative value gives a brief printout instead of a full one."
+            Case "lbliPlot"
+                Msg = "Time-distance curve plot, 1 to 4:" & vbCrLf & _
+                      "1 Uncorrected Travel Times" & vbCrLf & _
+                      "2 Datum Corrected Travel Times" & vbCrLf & _
+                      "3 Offset Shot Point Times Tied to End Shot Point Times" & vbCrLf & _
+                      "4 Travel Times with Layer 1 Removed"
+            Case "chkXtrue"
+                Msg = "Checked: the in-line geophone coordinates are measured along the ground, and each step " & _
+                      "between geophones is converted to a horizontal step using their elevations."
+            Case "lbledat", "lblxdat"
+                Msg = "Elevation and horizontal position of one of the two points of the datum plane."
+            Case "lblSlope", "lblIntcpt"
+                Msg = "Slope and intercept of the datum plane. The slope replaces the fitted ground slope " & _
+                      "when Use Average Ground Slope is 1."
+            Case "lblSlimit"
+                Msg = "Largest ground slope allowed: fitted slopes are held within plus or minus this value. " & _
+                      "Blank or 0 gives 0.5."
+            Case "lblTlimit"
+                Msg = "Largest time residual allowed: a larger one moves an end point by this much only " & _
+                      "and is flagged. Blank or 0 gives 10."
+            Case "lblescale", "lblxscale", "lbltscale"
+                Msg = "Scales of the printer plots in the listing: elevation per column, horizontal distance " & _
+                      "per row and milliseconds per column. Blank, 0 or negative gives 5, 8.333 and 1."
+            Case "lblitrace"
+                Msg = "1 prints the intermediate results of ray tracing for each layer, 0 does not. " & _
+                      "Any other value is taken as 0."
+            Case "lblOTAdj"
+                Msg = "0 or 1, any other value is taken as 0. With 0 the end shot points (codes 1 and 2 of the " & _
+                      "shot record) bound the profile and the times of offset shot points are tied to theirs; " & _
+                      "with 1 the full profile of all data is used."
+            Case "lblidip"
+                Msg = "1 uses the slope of the datum plane as the ground slope, 0 fits it from the data. " & _
+                      "Any other value is taken as 0."
+            Case "lblSprdSym"
+                Msg = "Symbol that names this spread in the listing."
+            Case "lblnShts"
+                Msg = "Number of shot points of this spread, up to the largest number on the General tab. " & _
+                      "The shot record has one row per shot point: symbol, type (F forward, L split, R reverse), " & _
+                      "elevation, X, Y, Z, uphole time, time adjustment and code (1 and 2 mark the end shot points)."
+            Case "lblnPhns"
+                Msg = "Number of geophones of this spread, up to the largest number on the General tab. " & _
+                      "The geophone record has one row per geophone: elevation, X, Y, then the arrival time " & _
+                      "and layer number for each shot point. In-line coordinates must increase from row to row."
+            Case "lblXshft"
+                Msg = "Added to the in-line coordinate of every shot point and geophone of this spread."
+        End Select
+        MsgBox(Msg, 64, "Help")
     End Sub
 End Class

@@ -627,8 +627,12 @@ Partial Public Class frmInput
 		' Because of the earlier check, the Else branch can only mean the metric option is set.
 		If optEng.Checked = True Then
 			Units = "E"
+			Dlbl = " ft"
+			Vlbl = " ft/s"
 		Else
 			Units = "M"
+			Dlbl = " m"
+			Vlbl = " m/s"
 		End If
 		' CheckState 1 means Checked. The flag is stored inverted, so a ticked box gives xtrue =
 		' 0.
@@ -637,20 +641,21 @@ Partial Public Class frmInput
 		Else
 			xtrue = 1
 		End If
+		' Tab page i holds spread i's boxes.
 		For i = 1 To nSprds
-			SprdSym(i) = editSprdSym1.Text
-			xshift(i) = Val(editXshft1.Text)
-			nShts(i) = Val(editnShts1.Text)
-			nPhns(i) = Val(editnPhns1.Text)
+			SprdSym(i) = tabInput.TabPages(i).Controls("editSprdSym" & i).Text
+			xshift(i) = Val(tabInput.TabPages(i).Controls("editXshft" & i).Text)
+			nShts(i) = Val(tabInput.TabPages(i).Controls("editnShts" & i).Text)
+			nPhns(i) = Val(tabInput.TabPages(i).Controls("editnPhns" & i).Text)
 		Next i
 		
 		'load velocity override data into index of velocity overrides
+		' With no override records the arrays are still sized, and stay empty.
+		modSRIM.nv = nv
+		ReDim Ovva(nSprds, nLay)
+		ReDim Ovha(nSprds, nLay)
+		ReDim lnv(nv)
 		If nv <> 0 Then
-			' The shared override count and the override arrays are set only in this branch.
-			modSRIM.nv = nv
-			ReDim Ovva(nSprds, nLay)
-			ReDim Ovha(nSprds, nLay)
-			ReDim lnv(nv)
 			For j = 1 To nv
 				lnv(j) = Tmp_lnv(j)
 				' ii is a layer number taken from the override list. It indexes the second
@@ -1536,6 +1541,7 @@ Partial Public Class frmInput
 		End Select
 		' This line is reached only when every check has passed and all data has been copied. Each
 		' earlier Exit Sub leaves the form open so the input can be corrected.
+		PrevDataInput = True
 		Me.Close()
 	End Sub
 #End Region 
