@@ -103,8 +103,8 @@ Public Class frmExitPt
             Exit Sub
         End If
 
-        ' ExitPt carries the print choice in its sign, as SIP reads it: full stores nexit as is,
-        ' brief stores it negated. For example, one ray-tracing pass (4) with brief printout gives -4.
+        ' ExitPt carries the print choice in its sign, as SIP reads it: full keeps nexit, brief
+        ' negates it. For example, one ray-tracing pass (4) with brief printout gives -4.
         If nprnt = 0 Then
             ExitPt = -nexit
         End If

@@ -6,7 +6,7 @@ Partial Public Class frmRunSIP
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub Plot(ByRef igoto As Integer)
-		Dim e, axdat As Single
+		Dim e, axdat, a As Single
 		Dim jfst, ltpt, jpt, ko, ibs1 As Integer
 		Dim sl, sl2, holdx, xext, wt As Single
 		Dim rv1, elmax, rdmd As Single

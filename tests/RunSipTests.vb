@@ -1,0 +1,172 @@
+''' <summary>
+''' Run SIP from the main window (frmExitPt, then frmRunSIP) on surveys over a flat refractor, so
+''' the listing must give back the velocities and depth the arrivals were made with. The listing
+''' is always in feet and ft/s.
+''' </summary>
+Public Class RunSipTests
+    Private Shared ReadOnly OutFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "srim-runsip-test.out")
+
+    ''' <summary>nS spreads of 12 geophones with forward, centre and reverse shots over a refractor 20 ft down (1500 over 6000 ft/s), or in metres 6 m down (500 over 2000 m/s).</summary>
+    Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean)
+        Dim v1 = If(metric, 500.0, 1500.0), v2 = If(metric, 2000.0, 6000.0), depth = If(metric, 6.0, 20.0)
+        MakeSurvey(nS, 12, If(metric, 5, 20), "FLR", {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric)
+        ReDim Ovva(nS, 2), Ovha(nS, 2), lnv(0)
+    End Sub
+
+    ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
+    Private Shared Sub RunSip(ByVal exitPt As Integer, ByVal full As Boolean, ByVal check As Action(Of frmRunSIP))
+        IO.File.Delete(OutFile)
+        Using main As New frmMain
+            main.Show()
+            Answering(Sub() main.cmdRunSIP.PerformClick(),
+                      Expect(Of frmExitPt)(Sub(f)
+                                               Activated(f)
+                                               f.chkAllSprds.Checked = True
+                                               If exitPt = 3 Then f.optTermDelayTime.Checked = True Else f.optRunComp.Checked = True
+                                               If full Then f.optPrntFull.Checked = True Else f.optPrntBrief.Checked = True
+                                               OutputFileName = OutFile
+                                               f.cmdAccept.PerformClick()
+                                           End Sub),
+                      Expect(Of frmRunSIP)(Sub(f)
+                                               Answering(Sub() f.cmdRun.PerformClick())
+                                               check(f)
+                                               f.Close()
+                                           End Sub))
+        End Using
+    End Sub
+
+    ''' <summary>Raises Activated, as a window manager does when the dialog shows; Xvfb has none.</summary>
+    Private Shared Sub Activated(ByVal f As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The window's listing after a run.</summary>
+    Private Shared Function Listing(ByVal exitPt As Integer, ByVal full As Boolean) As String
+        Dim text = ""
+        RunSip(exitPt, full, Sub(f) text = f.txtResults.Text)
+        Return text
+    End Function
+
+    ''' <summary>The depths of the "Smoothed position" tables (shot points and geophones).</summary>
+    Private Shared Function Depths(ByVal listing As String) As List(Of Double)
+        Dim result As New List(Of Double), inTable = False
+        For Each line In listing.Split(ControlChars.Lf)
+            If line.Contains("Smoothed position") Then inTable = True
+            If line.Contains("Velocities used") Then inTable = False
+            Dim w = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            If inTable AndAlso w.Length = 5 AndAlso IsNumeric(w(3)) Then result.Add(Val(w(3)))
+        Next
+        Return result
+    End Function
+
+    ''' <summary>The velocities of the "Velocities used" rows that start with name (vertical or horizontal).</summary>
+    Private Shared Function Velocities(ByVal listing As String, ByVal name As String) As List(Of Double)
+        Return listing.Split(ControlChars.Lf).Where(Function(l) l.Trim().StartsWith(name)).
+            Select(Function(l) Val(l.Trim().Split(" "c).Last())).ToList()
+    End Function
+
+    Private Shared Sub AssertNear(ByVal expected As Double, ByVal values As List(Of Double), ByVal tolerance As Double)
+        Assert.NotEmpty(values)
+        For Each value In values
+            Assert.InRange(value, expected - tolerance, expected + tolerance)
+        Next
+    End Sub
+
+    <Theory>
+    <InlineData(3, False)>
+    <InlineData(6, True)>
+    Public Sub ListingGivesTheSurveysVelocitiesAndDepth(ByVal exitPt As Integer, ByVal metric As Boolean)
+        Survey(1, metric)
+        Dim k = If(metric, CONVERT, 1.0)
+        Dim shown = Listing(exitPt, True)
+        Assert.Equal(IO.File.ReadAllLines(OutFile), shown.Replace(vbCr, "").TrimEnd(ControlChars.Lf).Split(ControlChars.Lf))
+        AssertNear(If(metric, 500, 1500) * k, Velocities(shown, "vertical"), 15)
+        AssertNear(If(metric, 2000, 6000) * k, Velocities(shown, "horizontal"), 60)
+        Dim d = Depths(shown)
+        Assert.Equal(15, d.Count)
+        AssertNear(If(metric, 6, 20) * k, d, 0.5)
+    End Sub
+
+    <Fact>
+    Public Sub BothPlotsOpenAndDraw()
+        Survey(1, False)
+        RunSip(3, False, Sub(run)
+                             Answering(Sub() run.cmdPltTD.PerformClick(),
+                                       Expect(Of frmSipTD)(Sub(f)
+                                                               f.Refresh()
+                                                               Assert.True(Drawn(f.picTD.Image))
+                                                               f.Close()
+                                                           End Sub))
+                             Answering(Sub() run.cmdPltSec.PerformClick(),
+                                       Expect(Of frmModSec)(Sub(f)
+                                                                f.Refresh()
+                                                                Assert.True(Drawn(f.picGeoSec.Image))
+                                                                f.Close()
+                                                            End Sub))
+                         End Sub)
+    End Sub
+
+    ''' <summary>True when the plot's bitmap holds more than one colour.</summary>
+    Private Shared Function Drawn(ByVal image As Drawing.Image) As Boolean
+        Dim bmp = DirectCast(image, Drawing.Bitmap)
+        For x = 0 To bmp.Width - 1 Step 2
+            For y = 0 To bmp.Height - 1 Step 2
+                If bmp.GetPixel(x, y) <> bmp.GetPixel(0, 0) Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub FullListsTheDetailsThatBriefLeavesOut()
+        Survey(1, False)
+        Dim full = Listing(3, True), brief = Listing(3, False)
+        For Each detail In {"V1 for direct rays", "velocity from reversed shot pairs", "Weighted avg velocity"}
+            Assert.Contains(detail, full)
+            Assert.DoesNotContain(detail, brief)
+        Next
+        Assert.Equal(Depths(full), Depths(brief))
+    End Sub
+
+    <Fact>
+    Public Sub TwoSpreadsRunTogether()
+        Survey(2, False)
+        Dim shown = Listing(6, True)
+        Assert.Contains("Velocities used, Spread  2", shown)
+        AssertNear(6000, Velocities(shown, "horizontal"), 60)
+        Dim d = Depths(shown)
+        Assert.Equal(30, d.Count)
+        AssertNear(20, d, 0.5)
+    End Sub
+
+    <Fact>
+    Public Sub CancelInExitPointRunsNothing()
+        Survey(1, False)
+        IO.File.Delete(OutFile)
+        Using main As New frmMain
+            main.Show()
+            Answering(Sub() main.cmdRunSIP.PerformClick(),
+                      Expect(Of frmExitPt)(Sub(f) f.cmdCancel.PerformClick()))
+        End Using
+        Assert.False(IO.File.Exists(OutFile))
+        Assert.Equal(0, ChkErr)
+    End Sub
+
+    <Fact>
+    Public Sub AcceptWithoutOutputFileAsksForIt()
+        Survey(1, False)
+        Using main As New frmMain
+            main.Show()
+            Answering(Sub() main.cmdRunSIP.PerformClick(),
+                      Expect(Of frmExitPt)(Sub(f)
+                                               Activated(f)
+                                               f.chkAllSprds.Checked = True
+                                               f.optTermDelayTime.Checked = True
+                                               f.optPrntFull.Checked = True
+                                               Answering(Sub() f.cmdAccept.PerformClick(), Message("Name of output file has not been selected."))
+                                               Assert.True(f.Visible)
+                                               f.cmdCancel.PerformClick()
+                                           End Sub))
+        End Using
+    End Sub
+End Class
