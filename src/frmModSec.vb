@@ -677,7 +677,6 @@ Public Class frmModSec
         LblY = LblY + rowht
         ' The box height follows the last row, so it grows with the number of spreads.
         e.Graphics.DrawRectangle(AxPen, xN, yN, lblhtlarge, LblY - yN)
-        e.Graphics.Dispose()
         AxPen.Dispose()
         TtlFont.Dispose()
         helv18.Dispose()

@@ -367,8 +367,8 @@ Public Class frmPlotTD
                                 lblOffset.Text = "Offset:"
                                 lblArrTime.Text = "Arrival Time:"
                                 lblLayerNum.Text = "Layer No:"
-                                editOffset.Text = PhnX(Gph, Spread).ToString("#,##0.0")
-                                editTime.Text = ArrTm(Gph, Shot, Spread).ToString("#,##0.#0")
+                                editOffset.Text = PhnX(Gph, Spread).ToString("###0.0")
+                                editTime.Text = ArrTm(Gph, Shot, Spread).ToString("###0.#0")
                                 editLayNum.Text = PhnLay(Gph, Shot, Spread).ToString
                                 Exit For
                             End If
@@ -377,14 +377,16 @@ Public Class frmPlotTD
                                 e.X <= SpXY(Spread, Shot, 1) + GeoHit And _
                                 e.Y >= SpXY(Spread, Shot, 2) - GeoHit And _
                                 e.Y <= SpXY(Spread, Shot, 2) + GeoHit) Then
-                            ' Shot points carry no arrival time, so the panel shows the shot
-                            ' position and layer 1.
+                            ' Shot points carry no arrival time and have nothing to edit, so, as
+                            ' after regression, the labels show the shot position and layer 1 and
+                            ' the edit boxes are hidden.
                             lblSprdNum.Text = "  Shot Sym: " & ShtSym(Shot, Spread)
                             lblGeoNum.Text = "  Geophone No: NA"
 
-                            editOffset.Text = SpX(Shot, Spread).ToString("#,##0.0")
-                            editTime.Text = ""
-                            editLayNum.Text = "1"
+                            editOffset.Visible = False : editTime.Visible = False : editLayNum.Visible = False
+                            lblOffset.Text = "Offset: " & SpX(Shot, Spread).ToString("#,##0.0")
+                            lblArrTime.Text = "Arrival Time: NA"
+                            lblLayerNum.Text = "Layer No: 1"
                             Exit For
                         End If
                     Next Shot
@@ -1320,9 +1322,9 @@ Public Class frmPlotTD
             Dim NumLin As Integer
             Dim Nl, LayNum As Integer
             Dim RedDotPen As Pen
-            ' Colours are indexed by layer number. Layer 1 is drawn red instead, so entry 0 is
-            ' never used, and layer numbers above 4 fall outside the array.
-            Dim RegLinLine() As Color = {Color.Green, Color.Blue, Color.Magenta, Color.Brown, Color.DarkGray}
+            ' Colours are indexed by layer number. Layer 1 is drawn red instead, so entries 0 and
+            ' 1 are never used.
+            Dim RegLinLine() As Color = {Color.Green, Color.Blue, Color.Magenta, Color.Brown, Color.DarkGray, Color.DarkOrange}
             RedDotPen = New Pen(Color.Red, 2)
 
             HeightPx = (picTD.ClientSize.Height)
@@ -1881,7 +1883,7 @@ Public Class frmPlotTD
 
         ElseIf RegressionComputed Then
             Dim Nl, LayNum As Integer
-            Dim RegLinLine() As Color = {Color.Green, Color.Blue, Color.Magenta, Color.Brown, Color.DarkGray}
+            Dim RegLinLine() As Color = {Color.Green, Color.Blue, Color.Magenta, Color.Brown, Color.DarkGray, Color.DarkOrange}
 
             For iSp = 1 To nSprds 'Loop through spreads
                 LineNum = 0
@@ -2246,13 +2248,11 @@ Public Class frmPlotTD
         e.Graphics.DrawRectangle(Ps, prvX, prvY, FrameWidth, StrTop - prvY)
 
         'Release objects created in print process
-        e.Graphics.Dispose()
         Ps.Dispose()
         GrnPen.Dispose()
         DataSummaryFont.Dispose()
         FontTitle.Dispose()
         LabelFont.Dispose()
-        e.Graphics.Dispose()
 
     End Sub
 

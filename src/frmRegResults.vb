@@ -20,9 +20,9 @@ Public Class frmRegResults
         For sid = 1 To nSprds
             i1 = 0
             For i = 1 To nShts(sid)
-                ' i1 counts only the selected shots, so AppVel, Ti and R are read by selected-shot
-                ' position, not by raw shot number; for example, with shots 1 and 3 selected, shot
-                ' 3 is read at index 2.
+                ' i1 follows the regression's line numbers, not the raw shot number: one per
+                ' selected shot, plus one after a split shot for its right-hand line, which is not
+                ' listed; for example, with shots 1 and 3 selected, shot 3 is read at index 2.
                 If SelSprds(sid, i) = 1 Then
                     i1 = i1 + 1
                     For j = 1 To nLay
@@ -36,6 +36,7 @@ Public Class frmRegResults
                                 R(sid, i1, j).ToString("0.0##").PadLeft(5, " "c) & vbCrLf
 
                     Next
+                    If ShtType(i, sid) = "L" Then i1 = i1 + 1
                 End If
             Next
 
@@ -163,7 +164,7 @@ Public Class frmRegResults
             For ShotNum = 1 To nShts(SprdNum)
                 If SelSprds(SprdNum, ShotNum) = 1 Then
                     iShot = iShot + 1
-                    ' Values are read with iShot, the selected-shot position, to match the screen
+                    ' Values are read with iShot, the regression line number, to match the screen
                     ' table.
                     For Lay = 1 To NLay
                         PrintTxt = SprdSym(SprdNum)
@@ -199,6 +200,7 @@ Public Class frmRegResults
 
 
                     Next
+                    If ShtType(ShotNum, SprdNum) = "L" Then iShot = iShot + 1
                 End If
 
             Next

@@ -233,6 +233,8 @@ Partial Public Class frmRunSIP
         If Choice = 7 Then
             Exit Sub
         End If
+        PrintDoc.DefaultPageSettings.Landscape = True
+        PrintDoc.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("Legal", 850, 1400)
 
         'Set the plot type
         PlotType = "TD"

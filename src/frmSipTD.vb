@@ -923,7 +923,7 @@ Partial Public Class frmSipTD
 
         nXDiv = 10                                                          ' Set the number of divisions on the x axis.
         DivX = xAxisIN / nXDiv                                              ' Set the distance between major divisons.
-        DistScale = MaxDist / nXDiv
+        DistScale = OffsetRange / nXDiv
         yb2 = ys1
 
         For r = 0 To nXDiv                                                  ' Draw tic marks and label
@@ -1372,7 +1372,6 @@ Partial Public Class frmSipTD
         ' The frame is drawn last because its height is known only after the last row. It closes
         ' one LineHeight below that row.
         e.Graphics.DrawRectangle(Axis, xs1, ys1, x1, yb1 - ys1)
-        e.Graphics.Dispose()
         Axis.Dispose()
         BrokenArrival.Dispose()
         FirstArrival.Dispose()

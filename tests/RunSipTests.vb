@@ -10,7 +10,6 @@ Public Class RunSipTests
     Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean)
         Dim v1 = If(metric, 500.0, 1500.0), v2 = If(metric, 2000.0, 6000.0), depth = If(metric, 6.0, 20.0)
         MakeSurvey(nS, 12, If(metric, 5, 20), "FLR", {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric)
-        ReDim Ovva(nS, 2), Ovha(nS, 2), lnv(0)
     End Sub
 
     ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
@@ -20,7 +19,6 @@ Public Class RunSipTests
             main.Show()
             Answering(Sub() main.cmdRunSIP.PerformClick(),
                       Expect(Of frmExitPt)(Sub(f)
-                                               Activated(f)
                                                f.chkAllSprds.Checked = True
                                                If exitPt = 3 Then f.optTermDelayTime.Checked = True Else f.optRunComp.Checked = True
                                                If full Then f.optPrntFull.Checked = True Else f.optPrntBrief.Checked = True
@@ -33,11 +31,6 @@ Public Class RunSipTests
                                                f.Close()
                                            End Sub))
         End Using
-    End Sub
-
-    ''' <summary>Raises Activated, as a window manager does when the dialog shows; Xvfb has none.</summary>
-    Private Shared Sub Activated(ByVal f As Form)
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
     End Sub
 
     ''' <summary>The window's listing after a run.</summary>
@@ -159,7 +152,6 @@ Public Class RunSipTests
             main.Show()
             Answering(Sub() main.cmdRunSIP.PerformClick(),
                       Expect(Of frmExitPt)(Sub(f)
-                                               Activated(f)
                                                f.chkAllSprds.Checked = True
                                                f.optTermDelayTime.Checked = True
                                                f.optPrntFull.Checked = True

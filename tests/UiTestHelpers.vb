@@ -8,6 +8,7 @@ Public Module UiTestHelpers
         Public ReadOnly Pending As New Queue(Of Action(Of Form))
         Public ReadOnly Seen As New HashSet(Of Form)
         Public ReadOnly Failures As New List(Of String)
+        Public ReadOnly Waits As New List(Of Form)
     End Class
 
     Private Current As Context
@@ -36,6 +37,11 @@ Public Module UiTestHelpers
         If ctx IsNot Current Then Exit Sub
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If ctx.Seen.Contains(f) OrElse Not f.Visible Then Continue For
+            ' A dialog is answered once it is active, so its Activated handler has run (2 s at most).
+            If Form.ActiveForm IsNot f AndAlso ctx.Waits.Where(Function(w) w Is f).Count() < 20 Then
+                ctx.Waits.Add(f)
+                Continue For
+            End If
             ctx.Seen.Add(f)
             If ctx.Pending.Count = 0 Then
                 ctx.Failures.Add("unexpected " & f.GetType().Name & ": " & f.Text & " " & MessageText(f))
