@@ -3,6 +3,13 @@
 # Ends with the line "N passed, N failed"; exits non-zero when a test fails.
 set -uo pipefail
 cd "$(dirname "$0")"
+# The print tests print to the stand-in PDF printer of the README's Printing section.
+if command -v cupsd > /dev/null; then
+    pgrep -x cupsd > /dev/null || cupsd
+    for i in $(seq 20); do lpstat -r | grep -q "is running" && break; sleep 0.5; done
+    lpstat -p PDF > /dev/null 2>&1 ||
+        lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd 2> /dev/null && lpoptions -d PDF > /dev/null
+fi
 dotnet build SRIM.Tests.vbproj -c Release -nologo -v q || exit 1
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner="$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
