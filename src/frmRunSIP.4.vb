@@ -83,14 +83,14 @@ loop1:
             hobv(l2, nixit)
             ' Each hobv point weighs twice a regression point. vreg 1.0 over 3 points and vhob 1.2
             ' over 2 points give (3.0 + 4.8) / (3 + 4) = 1.114, printed as 1114.
-            vv = (vreg(2) * preg(2) + 2.0F * vhob(2) * phob(2)) / (preg(2) + 2.0F * phob(2))
+            vv = (vreg(l2) * preg(l2) + 2.0F * vhob(l2) * phob(l2)) / (preg(l2) + 2.0F * phob(l2))
 
             ' The computed value fills every spread only when spread 1 has no override; iover = 0
             ' then suppresses the override table.
-            If vva(1, 2) = 0.0# Then
+            If vva(1, l2) = 0.0# Then
                 For i = 1 To nnSprds
-                    vva(i, 2) = vv
-                    vha(i, 2) = vv
+                    vva(i, l2) = vv
+                    vha(i, l2) = vv
                 Next
                 iover = 0
             End If

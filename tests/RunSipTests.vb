@@ -13,7 +13,7 @@ Public Class RunSipTests
     End Sub
 
     ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
-    Private Shared Sub RunSip(ByVal exitPt As Integer, ByVal full As Boolean, ByVal check As Action(Of frmRunSIP))
+    Private Shared Sub RunSip(ByVal exitPt As Integer, ByVal full As Boolean, ByVal check As Action(Of frmRunSIP), ByVal ParamArray runAnswers As Action(Of Form)())
         IO.File.Delete(OutFile)
         Using main As New frmMain
             main.Show()
@@ -26,7 +26,7 @@ Public Class RunSipTests
                                                f.cmdAccept.PerformClick()
                                            End Sub),
                       Expect(Of frmRunSIP)(Sub(f)
-                                               Answering(Sub() f.cmdRun.PerformClick())
+                                               Answering(Sub() f.cmdRun.PerformClick(), runAnswers)
                                                check(f)
                                                f.Close()
                                            End Sub))
@@ -119,6 +119,15 @@ Public Class RunSipTests
             Assert.DoesNotContain(detail, brief)
         Next
         Assert.Equal(Depths(full), Depths(brief))
+    End Sub
+
+    <Fact>
+    Public Sub ALayerWithoutPointsOrOverrideEndsTheRunWithItsMessage()
+        Survey(1, False)
+        nLay = 3
+        ReDim Ovva(1, 3), Ovha(1, 3)
+        RunSip(3, True, Sub(f) Return, Message("Error in subroutine SIP"))
+        Assert.Contains("Not enough points to define velocity for layer 3", IO.File.ReadAllText(OutFile))
     End Sub
 
     <Fact>

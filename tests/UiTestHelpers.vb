@@ -37,12 +37,13 @@ Public Module UiTestHelpers
         If ctx IsNot Current Then Exit Sub
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If ctx.Seen.Contains(f) OrElse Not f.Visible Then Continue For
-            ' A dialog is answered once it is active, so its Activated handler has run (2 s at most).
+            ' A dialog is answered once it is active (2 s at most), and its Activated handler has run.
             If Form.ActiveForm IsNot f AndAlso ctx.Waits.Where(Function(w) w Is f).Count() < 20 Then
                 ctx.Waits.Add(f)
                 Continue For
             End If
             ctx.Seen.Add(f)
+            Application.DoEvents()
             If ctx.Pending.Count = 0 Then
                 ctx.Failures.Add("unexpected " & f.GetType().Name & ": " & f.Text & " " & MessageText(f))
                 f.Close()
