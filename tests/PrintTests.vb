@@ -74,22 +74,7 @@ Public Class PrintTests
     ''' <summary>Runs SIP from the main window on a one-spread survey (exit point 3, so both plots open), then hands frmRunSIP to act.</summary>
     Private Shared Sub AfterRunSip(ByVal act As Action(Of frmRunSIP))
         MakeSurvey(1, 12, 100, "FLR", {600, 2400}, {0, 300})
-        Using main As New frmMain
-            main.Show()
-            Answering(Sub() main.cmdRunSIP.PerformClick(),
-                      Expect(Of frmExitPt)(Sub(f)
-                                               f.chkAllSprds.Checked = True
-                                               f.optTermDelayTime.Checked = True
-                                               f.optPrntBrief.Checked = True
-                                               OutputFileName = IO.Path.Combine(IO.Path.GetTempPath(), "srim-print-test.out")
-                                               f.cmdAccept.PerformClick()
-                                           End Sub),
-                      Expect(Of frmRunSIP)(Sub(f)
-                                               Answering(Sub() f.cmdRun.PerformClick())
-                                               act(f)
-                                               f.Close()
-                                           End Sub))
-        End Using
+        RunSipTests.RunSip(3, False, act)
     End Sub
 
     <Fact>

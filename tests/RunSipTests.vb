@@ -13,7 +13,7 @@ Public Class RunSipTests
     End Sub
 
     ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
-    Private Shared Sub RunSip(ByVal exitPt As Integer, ByVal full As Boolean, ByVal check As Action(Of frmRunSIP), ByVal ParamArray runAnswers As Action(Of Form)())
+    Friend Shared Sub RunSip(ByVal exitPt As Integer, ByVal full As Boolean, ByVal check As Action(Of frmRunSIP), ByVal ParamArray runAnswers As Action(Of Form)())
         IO.File.Delete(OutFile)
         Using main As New frmMain
             main.Show()
