@@ -1483,16 +1483,9 @@ Partial Public Class frmDataInput
 
     ''' <summary>
     ''' Shows the controls of spreads 1 to n on their tabs and hides those of the other spreads.
-    ''' Tab page k + 1 holds only spread k's controls. An n outside 1 to 5 changes nothing.
+    ''' The routine is frmInput's, as for the other data-entry events.
     ''' </summary>
     Private Sub ResetSpreadControls(ByVal n As Integer)
-        Dim k As Integer
-        Dim ctl As System.Windows.Forms.Control
-        If n < 1 Or n > MAXSPREADS Then Exit Sub
-        For k = 1 To MAXSPREADS
-            For Each ctl In tabInput.TabPages(k).Controls
-                ctl.Visible = (k <= n)
-            Next
-        Next
+        frmInput.ResetSpreadControls(tabInput, n)
     End Sub
 End Class

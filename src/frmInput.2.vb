@@ -1360,11 +1360,16 @@ Partial Public Class frmInput
     ''' Tab page k + 1 holds only spread k's controls. An n outside 1 to 5 changes nothing.
     ''' </summary>
     Private Sub ResetSpreadControls(ByVal n As Integer)
+        ResetSpreadControls(tabInput, n)
+    End Sub
+
+    ''' <summary>The same on the tabs of this form or of frmDataInput.</summary>
+    Friend Shared Sub ResetSpreadControls(ByVal tabs As TabControl, ByVal n As Integer)
         Dim k As Integer
         Dim ctl As System.Windows.Forms.Control
         If n < 1 Or n > MAXSPREADS Then Exit Sub
         For k = 1 To MAXSPREADS
-            For Each ctl In tabInput.TabPages(k).Controls
+            For Each ctl In tabs.TabPages(k).Controls
                 ctl.Visible = (k <= n)
             Next
         Next
