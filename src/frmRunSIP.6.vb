@@ -11,6 +11,8 @@ Partial Public Class frmRunSIP
 		Dim xStart1, xEnd1, eStart1, eEnd1, tl1, tll1, slp1 As Single
 		Dim xStart2, xEnd2, eStart2, eEnd2, tl2, tll2, slp2 As Single
 		Dim isprd, ilay, ilayUp, idir, iend, ix1, ix2, nseg, ndip, jlo, jhi, iter As Integer
+		' The ray walks into other spreads, so their counts stay local and the caller keeps its own.
+		Dim jn, kn As Integer
 		Dim msg, fIter, f1, f2, f3, f4, f5, f6, f7, f8 As String
 		Dim eps As Single = 0.000001
 

@@ -64,7 +64,8 @@ Partial Public Class frmRunSIP
     Private Sub ave(ByRef X1 As Single, ByRef X2 As Single, ByRef l2 As Integer, ByRef pa As Single, ByRef ea As Single)
         Dim pt, et, Y1, Y2, dX, pbar, ebar, n As Single
         Dim iXtal, iSpr, m, i As Integer
-        Dim j As Integer
+        ' jn and kn are local so that a caller looping over its own spread keeps its counts.
+        Dim j, jn, kn As Integer
         pbar = 0
         ebar = 0
         n = 0
@@ -74,8 +75,6 @@ Partial Public Class frmRunSIP
         dX = 0
 TOP:
         For iSpr = 1 To nnSprds
-            ' jn and kn are form fields, so each call leaves them holding the last spread's
-            ' counts.
             jn = nnShts(iSpr) 'set at run time
             kn = nnPhns(iSpr)
             For iXtal = 1 To jn

@@ -6,10 +6,10 @@
 Public Class RunSipTests
     Private Shared ReadOnly OutFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "srim-runsip-test.out")
 
-    ''' <summary>nS spreads of 12 geophones with forward, centre and reverse shots over a refractor 20 ft down (1500 over 6000 ft/s), or in metres 6 m down (500 over 2000 m/s).</summary>
-    Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean)
+    ''' <summary>nS spreads of 12 geophones (or phones(s - 1)) with forward, centre and reverse shots over a refractor 20 ft down (1500 over 6000 ft/s), or in metres 6 m down (500 over 2000 m/s).</summary>
+    Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean, Optional ByVal phones() As Integer = Nothing)
         Dim v1 = If(metric, 500.0, 1500.0), v2 = If(metric, 2000.0, 6000.0), depth = If(metric, 6.0, 20.0)
-        MakeSurvey(nS, 12, If(metric, 5, 20), "FLR", {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric)
+        MakeSurvey(nS, 12, If(metric, 5, 20), "FLR", {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric, True, phones)
     End Sub
 
     ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
@@ -138,6 +138,23 @@ Public Class RunSipTests
         AssertNear(6000, Velocities(shown, "horizontal"), 60)
         Dim d = Depths(shown)
         Assert.Equal(30, d.Count)
+        AssertNear(20, d, 0.5)
+    End Sub
+
+    <Theory>
+    <InlineData(12, 8)>
+    <InlineData(8, 12)>
+    Public Sub SpreadsOfUnequalSizeRunTogether(ByVal first As Integer, ByVal second As Integer)
+        Survey(2, False, {first, second})
+        Dim shown = ""
+        RunSip(6, True, Sub(f)
+                            shown = f.txtResults.Text
+                            Assert.True(f.cmdPltTD.Enabled And f.cmdPltSec.Enabled)
+                        End Sub)
+        AssertNear(1500, Velocities(shown, "vertical"), 15)
+        AssertNear(6000, Velocities(shown, "horizontal"), 60)
+        Dim d = Depths(shown)
+        Assert.Equal(first + second + 6, d.Count)
         AssertNear(20, d, 0.5)
     End Sub
 

@@ -4,17 +4,18 @@
 ''' </summary>
 Public Module SurveyTestData
     ''' <summary>
-    ''' nSpreads spreads laid end to end, each of nPhones geophones dx apart (spread s has its
-    ''' geophones at x0 + dx ... x0 + nPhones * dx, x0 = (s - 1) * nPhones * dx), ground flat at
-    ''' elevation 100. shotTypes gives each spread's shot points: "F" one dx before the first
-    ''' geophone, "L" halfway between the middle two, "R" one dx after the last. Layer n has
+    ''' nSpreads spreads laid end to end, each of nPhones geophones dx apart, or of phones(s - 1)
+    ''' where given (none more than nPhones); a spread's geophones lie at x0 + dx, x0 + 2 * dx ...,
+    ''' x0 being where the spread before it ends, ground flat at elevation 100. shotTypes gives
+    ''' each spread's shot points: "F" one dx before the first geophone, "L" halfway between the middle two, "R" one dx after the last. Layer n has
     ''' velocity v(n - 1) (units/s) and intercept time ti(n - 1) (ms); each arrival time is the first
     ''' of them, rounded to 0.01 ms as a user types it, and its geophone is assigned that layer, or
     ''' layer 0 when assign is False.
     ''' </summary>
     Public Sub MakeSurvey(ByVal nSpreads As Integer, ByVal nPhones As Integer, ByVal dx As Single, ByVal shotTypes As String,
                           ByVal v() As Double, ByVal ti() As Double,
-                          Optional ByVal metric As Boolean = True, Optional ByVal assign As Boolean = True)
+                          Optional ByVal metric As Boolean = True, Optional ByVal assign As Boolean = True,
+                          Optional ByVal phones() As Integer = Nothing)
         Dim nShot = shotTypes.Length
         nSprds = nSpreads : nsp = nShot : nps = nPhones : nLay = v.Length : nv = 0
         ProjName = "Test survey" : Units = If(metric, "M", "E") : xtrue = 0 : ExitPt = 3 : iplot = 1
@@ -27,18 +28,19 @@ Public Module SurveyTestData
         ReDim PhnElv(nPhones, nSpreads), PhnX(nPhones, nSpreads), PhnY(nPhones, nSpreads)
         ReDim ArrTm(nPhones, nShot, nSpreads), PhnLay(nPhones, nShot, nSpreads)
         ReDim Ovva(nSpreads, nLay), Ovha(nSpreads, nLay), lnv(0)
+        Dim x0 = 0.0
         For s = 1 To nSpreads
-            nPhns(s) = nPhones : nShts(s) = nShot : SprdSym(s) = CStr(s)
-            Dim x0 = (s - 1) * nPhones * dx
+            Dim spreadPhones = If(phones Is Nothing, nPhones, phones(s - 1))
+            nPhns(s) = spreadPhones : nShts(s) = nShot : SprdSym(s) = CStr(s)
             For j = 1 To nShot
                 Dim type = shotTypes.Substring(j - 1, 1)
                 ShtSym(j, s) = ChrW(64 + j) : ShtType(j, s) = type : SpElv(j, s) = 100
-                SpX(j, s) = x0 + dx * If(type = "F", 0, If(type = "R", nPhones + 1, (nPhones + 1) / 2))
+                SpX(j, s) = x0 + dx * If(type = "F", 0, If(type = "R", spreadPhones + 1, (spreadPhones + 1) / 2))
                 jccc(j, s) = If(type = "F", 1, If(type = "R", 2, 0))
                 If jccc(j, s) = 1 Then jaa(s) = j
                 If jccc(j, s) = 2 Then jbb(s) = j
             Next
-            For k = 1 To nPhones
+            For k = 1 To spreadPhones
                 PhnElv(k, s) = 100 : PhnX(k, s) = x0 + k * dx
                 For j = 1 To nShot
                     Dim d = Math.Abs(PhnX(k, s) - SpX(j, s))
@@ -47,6 +49,7 @@ Public Module SurveyTestData
                     PhnLay(k, j, s) = If(assign, times.IndexOf(times.Min()) + 1, 0)
                 Next
             Next
+            x0 += spreadPhones * dx
         Next
     End Sub
 
