@@ -18,6 +18,7 @@ Public Class frmModSec
     ''' scale every point. Printing also reuses the values left by the last paint.
     ''' </summary>
     Private Sub frmModSec_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles MyBase.Paint
+        If Units = "M" Then ScaleSection(1 / CONVERT)
         Try
             DrawElevAxis()
             DrawDistanceAxis()
@@ -25,6 +26,35 @@ Public Class frmModSec
         Catch ex As Exception
             MessageBox.Show("Plot operation failed!  Form incomplete." & vbCrLf & ex.Message, "Plot Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        If Units = "M" Then ScaleSection(CONVERT)
+    End Sub
+    ''' <summary>
+    ''' The SIP arrays hold positions and elevations in feet and velocities in ft/ms. For a metric
+    ''' survey they are divided by CONVERT in place before the section is drawn or printed, and
+    ''' multiplied back afterwards, array for array, so that they stay in feet.
+    ''' </summary>
+    Private Sub ScaleSection(ByVal f As Double)
+        Dim i As Integer, j As Integer, k As Integer
+        For i = 1 To nnSprds
+            For j = 1 To nnShts(i)
+                xsp(j, i) = xsp(j, i) * f
+                esp(j, i) = esp(j, i) * f
+                For k = 1 To nLay - 1
+                    ers(j, i, k) = ers(j, i, k) * f
+                Next
+            Next
+            For j = 1 To nnPhns(i)
+                xg(j, i) = xg(j, i) * f
+                eg(j, i) = eg(j, i) * f
+                For k = 1 To nLay - 1
+                    erp(j, i, k) = erp(j, i, k) * f
+                Next
+            Next
+            For k = 1 To nLay
+                vva(i, k) = vva(i, k) * f
+                vha(i, k) = vha(i, k) * f
+            Next
+        Next
     End Sub
     Private Sub cmdPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrint.Click
         ' ChkErr nonzero means the axis dialog was abandoned. It is cleared here so the next print
@@ -801,6 +831,11 @@ Public Class frmModSec
     ''' HasMorePages is never set, so the job prints one page.
     ''' </summary>
     Private Sub PrintDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
-        PrntGeoSection(e)
+        If Units = "M" Then ScaleSection(1 / CONVERT)
+        Try
+            PrntGeoSection(e)
+        Finally
+            If Units = "M" Then ScaleSection(CONVERT)
+        End Try
     End Sub
 End Class

@@ -99,6 +99,28 @@ Public Class RunSipTests
                          End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MetricSectionIsDrawnInMetres()
+        Survey(1, True)
+        RunSip(6, False, Sub(run)
+                             Dim feet = xg(12, 1)
+                             Answering(Sub() run.cmdPltSec.PerformClick(),
+                                       Expect(Of frmModSec)(Sub(f)
+                                                                f.Refresh()
+                                                                Dim value = Function(name As String) GetType(frmModSec).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                                                                Assert.Equal(0.0, CDbl(value("MinDist")), 1)
+                                                                Assert.Equal(65.0, CDbl(value("MaxDist")), 1)
+                                                                Dim ypos = DirectCast(value("ypos"), Single(,))
+                                                                For k = 1 To ypos.GetUpperBound(0)
+                                                                    Assert.Equal(100.0, ypos(k, 1), 1)
+                                                                    Assert.InRange(ypos(k, 2), 93.5, 94.5)
+                                                                Next
+                                                                f.Close()
+                                                            End Sub))
+                             Assert.Equal(feet, xg(12, 1), 3)
+                         End Sub)
+    End Sub
+
     ''' <summary>True when the plot's bitmap holds more than one colour.</summary>
     Private Shared Function Drawn(ByVal image As Drawing.Image) As Boolean
         Dim bmp = DirectCast(image, Drawing.Bitmap)
