@@ -2385,6 +2385,8 @@ Public Class frmPlotTD
                                     'Locate shot point location in target box
                                     px = picTD.ClientRectangle.Width * (SpX(iSh, iSp) - MinDist) / OffsetRange
                                     py = HeightPx
+                                    SpXY(iSp, iSh, 1) = CInt(px)
+                                    SpXY(iSp, iSh, 2) = CInt(py)
                                     Loc = New Point(px - GeoHit, py - GeoHit)
                                     Plt.FillRectangle(Brushes.Red, New Rectangle(Loc, SymPeephl))
                                     'Locate geophone positions in target box
@@ -2392,6 +2394,8 @@ Public Class frmPlotTD
                                         If ArrTm(iPh, iSh, iSp) <> 0 Then
                                             px = picTD.ClientRectangle.Width * (PhnX(iPh, iSp) - MinDist) / OffsetRange
                                             py = HeightPx - picTD.ClientRectangle.Height * ArrTm(iPh, iSh, iSp) / MaxTime
+                                            GeoXY(iSp, iPh, iSh, 1) = CInt(px)
+                                            GeoXY(iSp, iPh, iSh, 2) = CInt(py)
                                             locPhn = New Point(px - GeoHit, py - GeoHit)
                                             Plt.FillRectangle(Brushes.Black, New Rectangle(locPhn, SymPeephl))
                                             'Plot geophone symbol for not-selected, open rectangle
@@ -2426,6 +2430,8 @@ Public Class frmPlotTD
                                     'Locate shot position on time-distance curve
                                     px = picTD.ClientRectangle.Width * (SpX(iSh, iSp) - MinDist) / OffsetRange
                                     py = HeightPx
+                                    SpXY(iSp, iSh, 1) = CInt(px)
+                                    SpXY(iSp, iSh, 2) = CInt(py)
                                     locSh = New Point(px - GeoHit, py - GeoHit)
                                     Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymPeephl))
 
@@ -2433,6 +2439,8 @@ Public Class frmPlotTD
                                 Case "R"
                                     px = picTD.ClientRectangle.Width * (SpX(iSh, iSp) - MinDist) / OffsetRange
                                     py = HeightPx
+                                    SpXY(iSp, iSh, 1) = CInt(px)
+                                    SpXY(iSp, iSh, 2) = CInt(py)
                                     locSh = New Point(px - GeoHit, py - GeoHit)
                                     'Plot shot point symbol
                                     Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymPeephl))

@@ -75,6 +75,22 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub RightClickAfterRegressionShowsForwardShotGeophonesAndShotPoints()
+        MakeTwoSpreadSurvey()
+        Plot(Sub(f)
+                 Dim phone = Spot(f, 1, 5, 1)
+                 f.cmdRegress.PerformClick()
+                 RightClick(f, phone)
+                 Assert.Contains("Geophone No: 5", f.lblGeoNum.Text)
+                 Assert.Equal({"Offset: 500.0", "Arrival Time: " & ArrTm(5, 1, 1).ToString("#,##0.#0"), "Layer No: " & PhnLay(5, 1, 1)},
+                              {f.lblOffset.Text, f.lblArrTime.Text, f.lblLayerNum.Text})
+                 RightClick(f, New Drawing.Point(0, f.picTD.ClientSize.Height))
+                 Assert.Contains("Shot Sym: A", f.lblSprdNum.Text)
+                 Assert.Equal("Offset: 0.0", f.lblOffset.Text)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EditedTimeMovesThePointOnReplot()
         MakeTwoSpreadSurvey()
         Plot(Sub(f)
