@@ -87,6 +87,7 @@ Public Class frmModSec
             PrintDialog.PrinterSettings = New System.Drawing.Printing.PrinterSettings
             ans2 = PrintDialog.ShowDialog
             If ans2 = DialogResult.OK Then
+                PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                 PrintDoc.Print()
             ElseIf ans2 = DialogResult.Cancel Then
                 Exit Sub

@@ -268,6 +268,7 @@ Public Class frmPlotTD
                     dialogResult2 = PrintDialog.ShowDialog
                     If dialogResult2 = DialogResult.OK Then
                         Copies = PrintDialog.PrinterSettings.Copies()
+                        PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                         ' Each Print call raises PrintPage once and lays the whole page out again,
                         ' so each copy is a separate print job.
                         For Counter = 1 To Copies

@@ -58,6 +58,7 @@ Public Class frmRegResults
         Try
             If Result = DialogResult.OK Then
                 iCopy = PrintDialog.PrinterSettings.Copies
+                PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                 ' Each requested copy is sent as its own print job.
                 For n = 1 To iCopy
                     PrintDoc.Print()

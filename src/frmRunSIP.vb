@@ -260,6 +260,7 @@ Partial Public Class frmRunSIP
 
             Select Case PrintDialog.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
+                    PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                     PrintDoc.Print()
                 Case Windows.Forms.DialogResult.Cancel
                     Exit Sub

@@ -133,6 +133,7 @@ Partial Public Class frmSipTD
                 PDResult = .ShowDialog                                              'for persistance of settings, you will have to ID this
                 If PDResult = DialogResult.OK Then
                     MyValue = .PrinterSettings.Copies                               'Holds the number of copies selected.
+                    PrintDoc.PrinterSettings.PrinterName = .PrinterSettings.PrinterName
                     ' Print raises PrintDoc_PrintPage, which draws the whole plot through
                     ' TD_PrntPlot.
                     PrintDoc.Print()
