@@ -182,7 +182,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -196,7 +196,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -241,7 +241,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -255,7 +255,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -270,7 +270,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -284,7 +284,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -329,7 +329,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -343,7 +343,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -358,7 +358,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -372,7 +372,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -387,7 +387,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -401,7 +401,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -446,7 +446,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -460,7 +460,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -475,7 +475,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -489,7 +489,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -504,7 +504,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -518,7 +518,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -533,7 +533,7 @@ Partial Public Class frmInput
 							x2 = Val(.Cells(i - 1, 3).Text)
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
-								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 5 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If
@@ -547,7 +547,7 @@ Partial Public Class frmInput
 							xb2 = Val(.Cells(i - 1, 1).Text)
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
-								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
+								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 5 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
 								MsgBox(WrnMsg, 48, "Warning")
 								Exit Sub
 							End If

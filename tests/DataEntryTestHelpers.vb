@@ -32,9 +32,9 @@ Public Module DataEntryTestHelpers
 
     ''' <summary>
     ''' Fills the General tab (nv override records), then each spread tab: its boxes, Activate Data Entry
-    ''' Spreadsheets, and every cell of the grids it opened. Clicks Accept, answering the dialogs it opens.
+    ''' Spreadsheets, and every cell of the grids it opened.
     ''' </summary>
-    Public Sub AcceptSurvey(ByVal f As frmInput, ByVal nv As Integer, ByVal ParamArray answers As Action(Of Form)())
+    Public Sub TypeSurvey(ByVal f As frmInput, ByVal nv As Integer)
         Dim k, r, c As Integer
         f.txtProjTitle.Text = "Test line"
         f.editnSprds.Text = "2" : f.editMaxShts.Text = CStr(Shots) : f.editMaxPhns.Text = CStr(Phones)
@@ -57,6 +57,11 @@ Public Module DataEntryTestHelpers
                 For c = 0 To 8 : geo.Cells(r - 1, c).Text = GeoText(k, r, c) : Next
             Next
         Next
+    End Sub
+
+    ''' <summary>Types the survey (TypeSurvey), then clicks Accept, answering the dialogs it opens.</summary>
+    Public Sub AcceptSurvey(ByVal f As frmInput, ByVal nv As Integer, ByVal ParamArray answers As Action(Of Form)())
+        TypeSurvey(f, nv)
         Answering(Sub() f.cmdAccept.PerformClick(), answers)
     End Sub
 

@@ -85,6 +85,22 @@ Public Class DataEntryTests
     End Sub
 
     <Fact>
+    Public Sub OutOfOrderCoordinatesAreWarnedInTheirOwnSpread()
+        PrevDataInput = False
+        Using f As New frmInput
+            f.Show()
+            TypeSurvey(f, 0)
+            Dim shot = f.sprdShot2.Sheets(0), geo = f.sprdGeo2.Sheets(0)
+            geo.Cells(3, 1).Text = "2025"
+            Answering(Sub() f.cmdAccept.PerformClick(), Message("In line coordinate for geophone  4 in spread 2 is greater"))
+            geo.Cells(3, 1).Text = GeoText(2, 4, 1)
+            shot.Cells(2, 3).Text = "2100"
+            Answering(Sub() f.cmdAccept.PerformClick(), Message("shot point symbol S23 in spread 2 is greater"))
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RightClickOnACaptionShowsItsHelp()
         PrevDataInput = False
         Using f As New frmInput
