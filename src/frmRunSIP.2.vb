@@ -40,6 +40,9 @@ Partial Public Class frmRunSIP
 		Dim ag As Single
 		Dim arad As Single
 		
+		' A metric survey's datum is held in metres; the run takes it in feet, as SetupProblem
+		' takes the rest, and the Finally below hands it back in metres.
+		If Units = "M" Then ScaleDatum(CONVERT)
 		'  Error catch-all
 		Try
 			SetupProblem()
@@ -754,6 +757,8 @@ L9999:
 			' ChkErr tells the caller the run failed after the message is shown.
 			ChkErr = 1
 			MessageBox.Show("Error in subroutine SIP " & vbCrLf & Exp.Message, "Computation Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+		Finally
+			If Units = "M" Then ScaleDatum(1 / CONVERT)
 		End Try
 
 	End Sub

@@ -402,4 +402,12 @@ BOT:            i = i + 1
             End If
         Next ns
     End Sub
+
+    ' Multiplies the datum points and intercept by f; the slope has no unit. An intercept that
+    ' the run fits by least squares, in feet, is so handed back in metres too.
+    Private Sub ScaleDatum(ByVal f As Double)
+        Edat1 = Edat1 * f : Xdat1 = Xdat1 * f
+        Edat2 = Edat2 * f : Xdat2 = Xdat2 * f
+        a = a * f
+    End Sub
 End Class

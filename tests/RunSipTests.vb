@@ -121,6 +121,24 @@ Public Class RunSipTests
                          End Sub)
     End Sub
 
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub MetricDatumIsUsedInFeetAndKeptInMetres(ByVal typed As Boolean)
+        Survey(1, True)
+        If typed Then Edat1 = 100 : Xdat1 = 0 : Edat2 = 100 : Xdat2 = 65 : a = 100
+        PrevDataInput = True
+        Dim shown = Listing(6, True), first = Depths(shown)
+        Assert.Contains("datum elev =   328.1 +", shown)
+        AssertNear(6 * CONVERT, first, 0.5)
+        Using f As New frmInput
+            f.Show()
+            Assert.Equal(100.0, Val(f.editIntcpt.Text), 2)
+            Answering(Sub() f.cmdAccept.PerformClick())
+        End Using
+        Assert.Equal(first, Depths(Listing(6, True)))
+    End Sub
+
     ''' <summary>True when the plot's bitmap holds more than one colour.</summary>
     Private Shared Function Drawn(ByVal image As Drawing.Image) As Boolean
         Dim bmp = DirectCast(image, Drawing.Bitmap)
