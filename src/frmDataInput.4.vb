@@ -8,7 +8,7 @@ Partial Public Class frmDataInput
     ''' Checks the page-one counts in a fixed order and shows only the first failing check. The
     ''' allowed ranges are spreads 1-5, shot points 1-7, geophones 1-48 and layers 1-5.
     ''' </summary>
-    Private Sub ReadPage1(ByVal Ret As Integer)
+    Private Sub ReadPage1(ByRef Ret As Integer)
         Dim Message As String
         Ret = 0
         ' Val reads only the leading number, so blank or non-numeric text gives 0 and falls into

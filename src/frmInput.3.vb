@@ -106,7 +106,7 @@ Partial Public Class frmInput
 			Case 1
 				' The row count comes from this spread's own shot-count box, not from msp, and it
 				' is not range-checked here.
-				ntr = Int(editnShts1.Text)
+				ntr = Int(Val(editnShts1.Text))
 				' With fewer than two rows there is nothing to compare. Each pass compares
 				' zero-based row i-2 with row i-1. Only a later value that is strictly smaller is
 				' rejected, so equal coordinates pass. For example, 0, 10, 10, 25 is accepted,
@@ -126,7 +126,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns1.Text)
+				npt = Int(Val(editnPhns1.Text))
 				' The same pairwise rule applies to geophone x in column 1, so equal neighbours
 				' pass.
 				If npt > 1 Then
@@ -145,7 +145,7 @@ Partial Public Class frmInput
 					End With
 				End If
 			Case 2
-				ntr = Int(editnShts1.Text)
+				ntr = Int(Val(editnShts1.Text))
 				If ntr > 1 Then
 					With sprdShot1.Sheets(0)
 						For i = 2 To ntr
@@ -160,7 +160,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns1.Text)
+				npt = Int(Val(editnPhns1.Text))
 				If npt > 1 Then
 					With sprdGeo1.Sheets(0)
 						For i = 2 To npt
@@ -174,7 +174,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nss = Int(editnShts2.Text)
+				nss = Int(Val(editnShts2.Text))
 				If nss > 1 Then
 					With sprdShot2.Sheets(0)
 						For i = 2 To nss
@@ -189,7 +189,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npc = Int(editnPhns2.Text)
+				npc = Int(Val(editnPhns2.Text))
 				If npc > 1 Then
 					With sprdGeo2.Sheets(0)
 						For i = 2 To npc
@@ -204,7 +204,7 @@ Partial Public Class frmInput
 					End With
 				End If
 			Case 3
-				ntr = Int(editnShts1.Text)
+				ntr = Int(Val(editnShts1.Text))
 				If ntr > 1 Then
 					With sprdShot1.Sheets(0)
 						For i = 2 To ntr
@@ -219,7 +219,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns1.Text)
+				npt = Int(Val(editnPhns1.Text))
 				If npt > 1 Then
 					With sprdGeo1.Sheets(0)
 						For i = 2 To npt
@@ -233,7 +233,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nss = Int(editnShts2.Text)
+				nss = Int(Val(editnShts2.Text))
 				If nss > 1 Then
 					With sprdShot2.Sheets(0)
 						For i = 2 To nss
@@ -248,7 +248,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npc = Int(editnPhns2.Text)
+				npc = Int(Val(editnPhns2.Text))
 				If npc > 1 Then
 					With sprdGeo2.Sheets(0)
 						For i = 2 To npc
@@ -262,7 +262,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nst = Int(editnShts3.Text)
+				nst = Int(Val(editnShts3.Text))
 				If nst > 1 Then
 					With sprdShot3.Sheets(0)
 						For i = 2 To nst
@@ -277,7 +277,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns3.Text)
+				npt = Int(Val(editnPhns3.Text))
 				If npt > 1 Then
 					With sprdGeo3.Sheets(0)
 						For i = 2 To npt
@@ -292,7 +292,7 @@ Partial Public Class frmInput
 					End With
 				End If
 			Case 4
-				ntr = Int(editnShts1.Text)
+				ntr = Int(Val(editnShts1.Text))
 				If ntr > 1 Then
 					With sprdShot1.Sheets(0)
 						For i = 2 To ntr
@@ -307,7 +307,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns1.Text)
+				npt = Int(Val(editnPhns1.Text))
 				If npt > 1 Then
 					With sprdGeo1.Sheets(0)
 						For i = 2 To npt
@@ -321,7 +321,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nss = Int(editnShts2.Text)
+				nss = Int(Val(editnShts2.Text))
 				If nss > 1 Then
 					With sprdShot2.Sheets(0)
 						For i = 2 To nss
@@ -336,7 +336,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npc = Int(editnPhns2.Text)
+				npc = Int(Val(editnPhns2.Text))
 				If npc > 1 Then
 					With sprdGeo2.Sheets(0)
 						For i = 2 To npc
@@ -350,7 +350,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nst = Int(editnShts3.Text)
+				nst = Int(Val(editnShts3.Text))
 				If nst > 1 Then
 					With sprdShot3.Sheets(0)
 						For i = 2 To nst
@@ -365,7 +365,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns3.Text)
+				npt = Int(Val(editnPhns3.Text))
 				If npt > 1 Then
 					With sprdGeo3.Sheets(0)
 						For i = 2 To npt
@@ -379,7 +379,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nsf = Int(editnShts4.Text)
+				nsf = Int(Val(editnShts4.Text))
 				If nsf > 1 Then
 					With sprdShot4.Sheets(0)
 						For i = 2 To nsf
@@ -394,7 +394,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npf = Int(editnPhns4.Text)
+				npf = Int(Val(editnPhns4.Text))
 				If npf > 1 Then
 					With sprdGeo4.Sheets(0)
 						For i = 2 To npf
@@ -409,7 +409,7 @@ Partial Public Class frmInput
 					End With
 				End If
 			Case 5
-				ntr = Int(editnShts1.Text)
+				ntr = Int(Val(editnShts1.Text))
 				If ntr > 1 Then
 					With sprdShot1.Sheets(0)
 						For i = 2 To ntr
@@ -424,7 +424,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns1.Text)
+				npt = Int(Val(editnPhns1.Text))
 				If npt > 1 Then
 					With sprdGeo1.Sheets(0)
 						For i = 2 To npt
@@ -438,7 +438,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nss = Int(editnShts2.Text)
+				nss = Int(Val(editnShts2.Text))
 				If nss > 1 Then
 					With sprdShot2.Sheets(0)
 						For i = 2 To nss
@@ -453,7 +453,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npc = Int(editnPhns2.Text)
+				npc = Int(Val(editnPhns2.Text))
 				If npc > 1 Then
 					With sprdGeo2.Sheets(0)
 						For i = 2 To npc
@@ -467,7 +467,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nst = Int(editnShts3.Text)
+				nst = Int(Val(editnShts3.Text))
 				If nst > 1 Then
 					With sprdShot3.Sheets(0)
 						For i = 2 To nst
@@ -482,7 +482,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npt = Int(editnPhns3.Text)
+				npt = Int(Val(editnPhns3.Text))
 				If npt > 1 Then
 					With sprdGeo3.Sheets(0)
 						For i = 2 To npt
@@ -496,7 +496,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nsf = Int(editnShts4.Text)
+				nsf = Int(Val(editnShts4.Text))
 				If nsf > 1 Then
 					With sprdShot4.Sheets(0)
 						For i = 2 To nsf
@@ -511,7 +511,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npf = Int(editnPhns4.Text)
+				npf = Int(Val(editnPhns4.Text))
 				If npf > 1 Then
 					With sprdGeo4.Sheets(0)
 						For i = 2 To npf
@@ -525,7 +525,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				nsl = Int(editnShts5.Text)
+				nsl = Int(Val(editnShts5.Text))
 				If nsl > 1 Then
 					With sprdShot5.Sheets(0)
 						For i = 2 To nsl
@@ -540,7 +540,7 @@ Partial Public Class frmInput
 						Next i
 					End With
 				End If
-				npl = Int(editnPhns5.Text)
+				npl = Int(Val(editnPhns5.Text))
 				If npl > 1 Then
 					With sprdGeo5.Sheets(0)
 						For i = 2 To npl
@@ -555,6 +555,14 @@ Partial Public Class frmInput
 					End With
 				End If
 		End Select
+		' A spread's own counts may not pass the maxima that size the shared arrays below.
+		For i = 1 To nSprds
+			If Val(tabInput.TabPages(i).Controls("editnShts" & i).Text) > msp Or Val(tabInput.TabPages(i).Controls("editnPhns" & i).Text) > nps Then
+				WrnMsg = "The number of shot points or geophones of spread " & i & " exceeds the maximum entered."
+				MsgBox(WrnMsg, 48, "Warning")
+				Exit Sub
+			End If
+		Next i
 		'set shared module variables
 		modSRIM.nSprds = nSprds
 		' nsp takes the maximum shot count, which fixes the shot dimension of every array below.
@@ -620,7 +628,7 @@ Partial Public Class frmInput
 		If tlim = 0 Then tlim = 10
 		' Int rounds toward negative infinity, so 2.7 gives 2 and -2.5 gives -3. The range check
 		' above used Val on the same text.
-		ExitPt = Int(editExit.Text)
+		ExitPt = Int(Val(editExit.Text))
 		' The check above accepted 1 through 4. Int then drops any fraction, so 3.9 is stored as
 		' 3.
 		iplot = Int(editiPlot.Text)

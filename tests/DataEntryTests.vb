@@ -101,6 +101,22 @@ Public Class DataEntryTests
     End Sub
 
     <Fact>
+    Public Sub ASpreadCountPastItsMaximumIsWarnedAndAnEmptyOneIsNoError()
+        PrevDataInput = False
+        Using f As New frmInput
+            f.Show()
+            TypeSurvey(f, 0)
+            f.editMaxShts.Text = CStr(Shots - 1)
+            Answering(Sub() f.cmdAccept.PerformClick(), Message("spread 1 exceeds the maximum"))
+            Assert.True(f.Visible)
+            f.editMaxShts.Text = CStr(Shots)
+            f.editnShts2.Text = ""
+            Answering(Sub() f.cmdAccept.PerformClick())
+        End Using
+        Assert.Equal({Shots, 0}, {nShts(1), nShts(2)})
+    End Sub
+
+    <Fact>
     Public Sub RightClickOnACaptionShowsItsHelp()
         PrevDataInput = False
         Using f As New frmInput
