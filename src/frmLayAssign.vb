@@ -42,6 +42,9 @@ Public Class frmLayAssign
 				' Odd column J holds shot J - S, as S counts pairs already passed; columns 1, 3, 5
 				' give shots 1, 2, 3.
 				sprdLayAssign.Text = Format(ArrTm(T, J - S, lss), "###0.0")
+				' The layer column beside it shows the layer already assigned.
+				sprdLayAssign.Col = J + 1
+				sprdLayAssign.Text = CStr(PhnLay(T, J - S, lss))
 				S = S + 1
 			Next 
 		Next 

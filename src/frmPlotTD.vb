@@ -304,19 +304,22 @@ Public Class frmPlotTD
     ''' Each change writes straight into the shared arrays at the indices saved by the last
     ''' right-click. Val turns empty or non-numeric text into 0. Nothing is redrawn until Replot.
     ''' </summary>
+    ' True while a right click fills the edit boxes, whose rounded text must not be written back.
+    Private Filling As Boolean
+
     Private Sub editOffset_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editOffset.TextChanged
         ' PhnX has no shot index, so this moves the geophone for every shot of the spread.
-        PhnX(kk, mm) = Val(editOffset.Text)
+        If Not Filling Then PhnX(kk, mm) = Val(editOffset.Text)
     End Sub
 
     Private Sub editTime_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editTime.TextChanged
         ' A time of 0 removes the point from plots and fits.
-        ArrTm(kk, jj, mm) = Val(editTime.Text)
+        If Not Filling Then ArrTm(kk, jj, mm) = Val(editTime.Text)
     End Sub
 
     Private Sub editLayNum_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editLayNum.TextChanged
         ' Layer 0 marks the geophone unassigned. CInt rounds Val's result, so 2.6 becomes layer 3.
-        PhnLay(kk, jj, mm) = CInt(Val(editLayNum.Text))
+        If Not Filling Then PhnLay(kk, jj, mm) = CInt(Val(editLayNum.Text))
     End Sub
 
 
@@ -358,9 +361,9 @@ Public Class frmPlotTD
                                 e.Y >= GeoXY(Spread, Gph, Shot, 2) - GeoHit And _
                                 e.Y <= GeoXY(Spread, Gph, Shot, 2) + GeoHit) Then
 
-                                ' The indices must be stored before the edit boxes are filled.
-                                ' Each Text assignment below raises TextChanged, which writes the
-                                ' displayed text back through mm, jj and kk.
+                                ' The indices must be stored before the edit boxes are filled, as
+                                ' a later edit writes through mm, jj and kk. Filling keeps the
+                                ' rounded text of the fill itself from being written back.
                                 mm = Spread : jj = Shot : kk = Gph
                                 lblSprdNum.Text = "  Spread Sym: " & SprdSym(Spread)
                                 lblGeoNum.Text = "  Geophone No: " & Gph.ToString
@@ -368,9 +371,11 @@ Public Class frmPlotTD
                                 lblOffset.Text = "Offset:"
                                 lblArrTime.Text = "Arrival Time:"
                                 lblLayerNum.Text = "Layer No:"
+                                Filling = True
                                 editOffset.Text = PhnX(Gph, Spread).ToString("###0.0")
                                 editTime.Text = ArrTm(Gph, Shot, Spread).ToString("###0.#0")
                                 editLayNum.Text = PhnLay(Gph, Shot, Spread).ToString
+                                Filling = False
                                 Exit For
                             End If
                         Next Gph

@@ -114,13 +114,18 @@ Public Class frmSelPlot
         Next y
 
     End Sub
+    ' Set once the first activation has readied the boxes.
+    Private BoxesReady As Boolean
     ''' <summary>
-    ''' Runs on every activation of the form, not only the first. Each time, it re-enables the
-    ''' frames and resets the check state and label of every shot it covers.
+    ''' Runs on the first activation of the form only, so the picks survive a message box or a
+    ''' switch to another window. It enables the frames and resets the check state and label of
+    ''' every shot it covers.
     ''' </summary>
     Private Sub frmSelPlot_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Dim x As Integer
         Dim Mycontrol As Control
+        If BoxesReady Then Exit Sub
+        BoxesReady = True
         ' An nSprds outside 1 to 5 matches no case, so all frames stay disabled and every box
         ' keeps its "NA".
         Select Case nSprds
@@ -323,12 +328,14 @@ Public Class frmSelPlot
                 x = 0
                 For Each Mycontrol In frameSprd1.Controls
                     x = x + 1
-                    ' This only ever writes 1. A 0 comes from Load, from Cancel or from clearing
-                    ' the all box, so an entry set by an earlier pass is not lowered here.
+                    ' A ticked box writes 1 and an unticked one 0, so a shot unticked after the
+                    ' all box was checked is not plotted.
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             ' x runs 1 to 7 here, which stays within the second bound of SelSprds.
                             SelSprds(1, x) = 1
+                        Else
+                            SelSprds(1, x) = 0
                         End If
                     End If
                 Next
@@ -339,6 +346,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(1, x) = 1
+                        Else
+                            SelSprds(1, x) = 0
                         End If
                     End If
                 Next
@@ -349,6 +358,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(2, x) = 1
+                        Else
+                            SelSprds(2, x) = 0
                         End If
                     End If
                 Next
@@ -359,6 +370,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(1, x) = 1
+                        Else
+                            SelSprds(1, x) = 0
                         End If
                     End If
                 Next
@@ -369,6 +382,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(2, x) = 1
+                        Else
+                            SelSprds(2, x) = 0
                         End If
                     End If
                 Next
@@ -379,6 +394,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(3, x) = 1
+                        Else
+                            SelSprds(3, x) = 0
                         End If
                     End If
                 Next
@@ -390,7 +407,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(1, x) = 1
-
+                        Else
+                            SelSprds(1, x) = 0
                         End If
                     End If
                 Next
@@ -402,7 +420,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(2, x) = 1
-
+                        Else
+                            SelSprds(2, x) = 0
                         End If
                     End If
                 Next
@@ -412,7 +431,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(3, x) = 1
-
+                        Else
+                            SelSprds(3, x) = 0
                         End If
                     End If
                 Next
@@ -422,7 +442,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(4, x) = 1
-
+                        Else
+                            SelSprds(4, x) = 0
                         End If
                     End If
                 Next
@@ -433,6 +454,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(1, x) = 1
+                        Else
+                            SelSprds(1, x) = 0
                         End If
                     End If
                 Next
@@ -444,8 +467,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(2, x) = 1
-
-
+                        Else
+                            SelSprds(2, x) = 0
                         End If
                     End If
                 Next
@@ -455,7 +478,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(3, x) = 1
-
+                        Else
+                            SelSprds(3, x) = 0
                         End If
                     End If
                 Next
@@ -466,7 +490,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(4, x) = 1
-
+                        Else
+                            SelSprds(4, x) = 0
                         End If
                     End If
                 Next
@@ -477,7 +502,8 @@ Public Class frmSelPlot
                     If Mycontrol.GetType Is GetType(CheckBox) Then
                         If DirectCast(Mycontrol, CheckBox).CheckState = CheckState.Checked Then
                             SelSprds(5, x) = 1
-
+                        Else
+                            SelSprds(5, x) = 0
                         End If
                     End If
                 Next

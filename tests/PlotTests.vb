@@ -54,14 +54,32 @@ Public Class PlotTests
     End Sub
 
     <Fact>
+    Public Sub ShotsUntickedAfterTheAllBoxStayUntickedAndAreNotPlotted()
+        MakeTwoSpreadSurvey()
+        Plot(Sub(f)
+                 For k = 1 To 12
+                     Assert.True(Drawn(f, Spot(f, 1, k, 1)))
+                     Assert.Equal(Drawing.Point.Empty, Spot(f, 2, k, 1))
+                 Next
+             End Sub,
+             Sub(f)
+                 f.chkAllSprds.Checked = True
+                 DirectCast(f.frameSprd2.Controls(0), CheckBox).Checked = False
+                 ' As when the user comes back from another window.
+                 Raise(f, "OnActivated", EventArgs.Empty)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RightClickShowsThePointAndChangesNothing()
         MakeTwoSpreadSurvey()
+        PhnX(12, 1) = 1200.26F
         Dim x = PhnX.Clone(), t = ArrTm.Clone(), lay = PhnLay.Clone()
         Plot(Sub(f)
-                 ' Geophone 12 of spread 1 is at 1,200 m, where spread 2's forward shot point is.
+                 ' Geophone 12 of spread 1 is at about 1,200 m, where spread 2's forward shot point is.
                  RightClick(f, Spot(f, 1, 12, 1))
                  Assert.Contains("Geophone No: 12", f.lblGeoNum.Text)
-                 Assert.Equal("1200.0", f.editOffset.Text)
+                 Assert.Equal("1200.3", f.editOffset.Text)
                  Assert.Equal("800.00", f.editTime.Text)
                  Assert.Equal("2", f.editLayNum.Text)
                  RightClick(f, New Drawing.Point(Spot(f, 1, 12, 1).X, f.picTD.ClientSize.Height))
@@ -112,21 +130,22 @@ Public Class PlotTests
         Dim assigned = DirectCast(PhnLay.Clone(), Integer(,,))
         MakeTwoSpreadSurvey(assign:=False)
         Plot(Sub(f)
-                 For s = 1 To 2
-                     Dim spread = s
+                 ' The third pass reopens spread 1, whose form shows the layers assigned, and accepts them as shown.
+                 For s = 1 To 3
+                     Dim pass = s, spread = If(s = 3, 1, s)
                      Answering(Sub() f.cmdSelLay.PerformClick(),
                                Expect(Of frmSelSpreads)(Sub(d)
                                                             DirectCast(d.gbOptions.Controls(spread - 1), RadioButton).Checked = True
                                                             d.cmdAccept.PerformClick()
                                                         End Sub),
                                Expect(Of frmLayAssign)(Sub(d)
-                                                           For k = 1 To 12
+                                                           For k = 1 To If(pass = 3, 0, 12)
                                                                For j = 1 To 2
                                                                    d.sprdLayAssign.Row = k : d.sprdLayAssign.Col = 2 * j
                                                                    d.sprdLayAssign.Text = CStr(assigned(k, j, spread))
                                                                Next
                                                            Next
-                                                           d.cmdAccept.PerformClick()
+                                                           Answering(Sub() d.cmdAccept.PerformClick())
                                                        End Sub))
                  Next
                  f.cmdRegress.PerformClick()
