@@ -719,12 +719,12 @@ loop1:
             kn = nnPhns(i)
 
             For l = 1 To jn
-                ' Shots outside ja to jb take this spread's correction at shot ja(1) or
-                ' jb(nnSprds).
+                ' Shots outside ja to jb take this spread's correction at its own shot ja(i) or
+                ' jb(i).
                 If l < ja(i) And jjoff = 0 Then
-                    o = ja(1)
+                    o = ja(i)
                 ElseIf l > jb(i) And jjoff = 0 Then
-                    o = jb(nnSprds)
+                    o = jb(i)
                 Else
                     GoTo 95
                 End If

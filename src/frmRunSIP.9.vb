@@ -127,7 +127,10 @@ BOT:            i = i + 1
         dX = Y2 - Y1
         Y1 = Y1 - dX '.....Extend search range of potentials, I.E. 'estimate' from linear extrapolation of surrounding layers
         Y2 = Y2 + dX
-
+        ' The wider window holds the first one, so its scan starts from empty sums.
+        pbar = 0
+        ebar = 0
+        n = 0
         GoTo TOP
     End Sub
     Private Sub admig(ByRef l1 As Integer, ByRef m As Integer, ByRef xb As Single)
