@@ -88,6 +88,7 @@ Public Class frmModSec
             ans2 = PrintDialog.ShowDialog
             If ans2 = DialogResult.OK Then
                 PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
+                PrintDoc.PrinterSettings.Copies = PrintDialog.PrinterSettings.Copies
                 PrintDoc.Print()
             ElseIf ans2 = DialogResult.Cancel Then
                 Exit Sub

@@ -79,6 +79,9 @@ Public Class frmRegResults
     Private Sub PrintDoc_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDoc.PrintPage
         PrntRegressResults(e)
     End Sub
+    ' Table rows already printed on earlier pages of this copy.
+    Private RowsPrinted As Integer
+
     Private Sub PrntRegressResults(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim PW As Single, PH As Single
         Dim MarginX As Single, MarginY As Single
@@ -92,6 +95,7 @@ Public Class frmRegResults
         Dim SprdNum As Short, ShotNum As Short
         Dim Lay As Short
         Dim iShot As Short
+        Dim Row As Integer
         MarginX = 1
         X = 1
         MarginY = 1
@@ -168,6 +172,15 @@ Public Class frmRegResults
                     ' Values are read with iShot, the regression line number, to match the screen
                     ' table.
                     For Lay = 1 To NLay
+                        ' Rows of earlier pages are passed over, and a row that does not fit above
+                        ' the bottom margin starts the next page.
+                        Row = Row + 1
+                        If Row <= RowsPrinted Then Continue For
+                        If Y + sliceHt > MarginY + PH And Row > RowsPrinted + 1 Then
+                            RowsPrinted = Row - 1
+                            e.HasMorePages = True
+                            GoTo PageDone
+                        End If
                         PrintTxt = SprdSym(SprdNum)
                         SzHdr = e.Graphics.MeasureString(PrintTxt, DataFont)
                         X = MarginX + ((wcol - SzHdr.Width) / 2)
@@ -206,9 +219,14 @@ Public Class frmRegResults
 
             Next
             ' An extra row height leaves a blank line between spreads.
-            Y = Y + sliceHt
+            If Row > RowsPrinted Then Y = Y + sliceHt
         Next
-
+        ' The last page done, the next copy starts again at the first row.
+        RowsPrinted = 0
+PageDone:
+        HdrFont.Dispose()
+        ColHdrFont.Dispose()
+        DataFont.Dispose()
     End Sub
 
 End Class

@@ -198,7 +198,7 @@ Partial Public Class frmRunSIP
 
         'Read until EOF
         Do Until EOF(fileNumber)
-            inValue = LineInput(1)
+            inValue = LineInput(fileNumber)
             ' Every line, including the last, gets a CrLf. Result starts as Nothing, which
             ' concatenates as an empty string, so an empty file leaves the box empty.
             Result = Result & inValue & vbCrLf
@@ -261,6 +261,7 @@ Partial Public Class frmRunSIP
             Select Case PrintDialog.ShowDialog()
                 Case Windows.Forms.DialogResult.OK
                     PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
+                    PrintDoc.PrinterSettings.Copies = PrintDialog.PrinterSettings.Copies
                     PrintDoc.Print()
                 Case Windows.Forms.DialogResult.Cancel
                     Exit Sub

@@ -134,6 +134,7 @@ Partial Public Class frmSipTD
                 If PDResult = DialogResult.OK Then
                     MyValue = .PrinterSettings.Copies                               'Holds the number of copies selected.
                     PrintDoc.PrinterSettings.PrinterName = .PrinterSettings.PrinterName
+                    PrintDoc.PrinterSettings.Copies = MyValue
                     ' Print raises PrintDoc_PrintPage, which draws the whole plot through
                     ' TD_PrntPlot.
                     PrintDoc.Print()

@@ -23,13 +23,19 @@ Public Class PrintTests
         Return pdf
     End Function
 
-    ''' <summary>An answer for Mono's page setup or print dialog, titled title: landscape if asked, then OK.</summary>
-    Private Shared Function PrintingDialog(ByVal title As String, Optional ByVal landscape As Boolean = False) As Action(Of Form)
+    ''' <summary>An answer for Mono's page setup or print dialog, titled title: landscape or copies if asked, then OK.</summary>
+    Private Shared Function PrintingDialog(ByVal title As String, Optional ByVal landscape As Boolean = False, Optional ByVal copies As Integer = 1) As Action(Of Form)
         Return Sub(f)
                    Assert.Equal(title, f.Text)
                    If landscape Then DirectCast(f.Controls.Find("radio_landscape", True)(0), RadioButton).Checked = True
+                   ' The print dialog's only number box is its copy count.
+                   If copies > 1 Then Descendants(f).OfType(Of NumericUpDown)().Single().Value = copies
                    f.AcceptButton.PerformClick()
                End Sub
+    End Function
+
+    Private Shared Function Descendants(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(child) {child}.Concat(Descendants(child)))
     End Function
 
     ''' <summary>An answer for frmAxesDim: axes of x by y inches, then OK.</summary>
@@ -59,13 +65,16 @@ Public Class PrintTests
     End Sub
 
     <Fact>
-    Public Sub RegressionResultsPrintMakesAPdf()
-        MakeTwoSpreadSurvey()
+    Public Sub RegressionResultsPrintOnAsManyPagesAsTheirRowsNeed()
+        ' Five spreads of three shots over five layers: 75 rows, more than one page holds (under Mono,
+        ' whose text measures in points, a page holds a single row: see the README).
+        MakeSurvey(5, 12, 100, "FLR", {300, 600, 1200, 2400, 4800}, {0, 416.67, 791.67, 1062.5, 1260.42})
         PlotTests.Plot(Sub(f)
                            f.cmdRegress.PerformClick()
                            Answering(Sub() f.cmdResults.PerformClick(),
                                      Expect(Of frmRegResults)(Sub(r)
-                                                                  Printed(Sub() r.cmdPrnt.PerformClick(), PrintingDialog("Print"))
+                                                                  Dim pdf = Printed(Sub() r.cmdPrnt.PerformClick(), PrintingDialog("Print"))
+                                                                  Assert.Matches("/Count ([2-9]|\d\d)", pdf)
                                                                   r.Close()
                                                               End Sub))
                        End Sub)
@@ -80,8 +89,9 @@ Public Class PrintTests
     <Fact>
     Public Sub RunSipListingPrintsOnLandscapeLegal()
         AfterRunSip(Sub(run)
-                        Dim pdf = Printed(Sub() run.cmdPrint.PerformClick(), Message("landscape", DialogResult.Yes), Axes("5", "3.5"), PrintingDialog("Print"))
+                        Dim pdf = Printed(Sub() run.cmdPrint.PerformClick(), Message("landscape", DialogResult.Yes), Axes("5", "3.5"), PrintingDialog("Print", copies:=2))
                         Assert.Contains("/MediaBox [0 0 1008 612]", pdf)
+                        Assert.Equal(2, run.PrintDoc.PrinterSettings.Copies)
                     End Sub)
     End Sub
 
@@ -92,14 +102,16 @@ Public Class PrintTests
                                   Expect(Of frmSipTD)(Sub(f)
                                                           f.Refresh()
                                                           Printed(Sub() f.cmdPrint.PerformClick(), Axes("8", "5"),
-                                                                                        PrintingDialog("Page Setup", landscape:=True), PrintingDialog("Print"))
+                                                                                        PrintingDialog("Page Setup", landscape:=True), PrintingDialog("Print", copies:=2))
+                                                          Assert.Equal(2, f.PrintDoc.PrinterSettings.Copies)
                                                           f.Close()
                                                       End Sub))
                         Answering(Sub() run.cmdPltSec.PerformClick(),
                                   Expect(Of frmModSec)(Sub(f)
                                                            f.Refresh()
                                                            Printed(Sub() f.cmdPrint.PerformClick(), Axes("5", "3.5"),
-                                                                                         PrintingDialog("Page Setup"), PrintingDialog("Print"))
+                                                                                         PrintingDialog("Page Setup"), PrintingDialog("Print", copies:=2))
+                                                           Assert.Equal(2, f.PrintDoc.PrinterSettings.Copies)
                                                            f.Close()
                                                        End Sub))
                     End Sub)
