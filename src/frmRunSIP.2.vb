@@ -132,15 +132,16 @@ Partial Public Class frmRunSIP
 				Dim x3, lv As Integer
 				For x3 = 1 To nv
 					lv = lnv(x3)
-					Dim y2 As Integer = 2
+					' y2 is the column before spread ns's block, 23 wide as its headings.
+					Dim y2 As Integer = 0
 					For ns = 1 To nnSprds
-						Print(2, Tab(5), lv.ToString("#"), Tab(8))
+						Print(2, Tab(y2 + 5), lv.ToString("#"), Tab(y2 + 8))
 						If ns < nnSprds Then
 							Print(2, (vva(ns, lv) * 1000).ToString("#####0.0").PadLeft(8) & (vha(ns, lv) * 1000).ToString("#####0.0").PadLeft(8))
 						Else
 							PrintLine(2, (vva(ns, lv) * 1000).ToString("#####0.0").PadLeft(8) & (vha(ns, lv) * 1000).ToString("#####0.0").PadLeft(8))
 						End If
-						y2 += 12
+						y2 += 23
 					Next ns
 				Next x3
 			End If
@@ -441,7 +442,9 @@ LL3000:
 							ja(ns) = i - 1
 							If i > 1 Then GoTo LL650
 							ja(ns) = 1
-							If ns = 1 Then xlim1 = xg(1, 1)
+							' Only the first spread sets the left limit and its margin.
+							If ns <> 1 Then GoTo LL800
+							xlim1 = xg(1, 1)
 							GoTo LL700
 						End If
 						ai = 190
@@ -637,7 +640,7 @@ LL6000:
 						Print(2, " Override V1 = ")
 						For ns = 1 To nnSprds
 							If ns < nnSprds Then
-								Print(2, Tab(16), (vva(ns, 1) * 1000).ToString("####0.0"))
+								Print(2, Tab(16 + 21 * (ns - 1)), (vva(ns, 1) * 1000).ToString("####0.0"))
 							Else
 								PrintLine(2, Spc(15), (vva(ns, 1) * 1000).ToString("####0.0"))
 							End If

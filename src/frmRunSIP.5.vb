@@ -811,7 +811,7 @@ Partial Public Class frmRunSIP
             ave(xPrev, xCur, l2, pos2, elev2)
             If elev2 <> 0 Then
                 erp(kn, nnSprds, l1) = terp(pos1, elev1, pos2, elev2, xg(kn, nnSprds))
-                trp(kn, nnSprds, l1) = (erp(kn, isp0, lm) - erp(kn, isp0, l1)) / vva(isp0, l1)
+                trp(kn, nnSprds, l1) = (erp(kn, nnSprds, lm) - erp(kn, nnSprds, l1)) / vva(nnSprds, l1)
             End If
 8000:       fillin(l1)
             If l1 = 0 Then

@@ -166,7 +166,7 @@ Partial Public Class frmRunSIP
 				If p(jl, k, isp) >= svxg Then GoTo 2230
 				' Example: ta = 39 and tscale = 2 give 19.5 + 2.5 = 22. The half-width column is
 				' (22 - 2) / 2 + 2 = 12.
-				lspt = CInt(ta(jl, k, isp) / tscale + 2.5)
+				lspt = CInt(Int(ta(jl, k, isp) / tscale + 2.5))
 				ltpt2 = CInt((lspt - 2) / 2.0# + 2.0#)
 				GoTo 2680
 2230: 
@@ -308,7 +308,7 @@ Partial Public Class frmRunSIP
 				jfst = 1
 				jlst = nnShts(isp)
 			Else 
-				jfst = ja(1)
+				jfst = ja(isp)
 				jlst = jb(isp)
 			End If
 			For i = jfst To jlst
