@@ -400,6 +400,7 @@ Public Class frmModSec
             g.FillRectangle(brush, rect)
             g.DrawString(Lbl & Vlbl, TextFont, New SolidBrush(Color.Black), LblX, LblY)
         Next i
+        g.Dispose() : aPen.Dispose() : brush.Dispose() : TextFont.Dispose()
     End Sub
     ''' <summary>
     ''' Prints the same section in inches, using the scale values, sorted stations and fill styles
@@ -637,7 +638,10 @@ Public Class frmModSec
             e.Graphics.FillRectangle(Brushes.White, rect)
             e.Graphics.DrawString(Lbl & Vlbl, helv14, New SolidBrush(Color.Black), LblX, LblY)
         Next i
-        If Not WriteReport Then Exit Sub
+        If Not WriteReport Then
+            AxPen.Dispose() : helv18.Dispose() : helv14.Dispose() : helv12.Dispose()
+            Exit Sub
+        End If
         yN = yN + yAxisIN
         Dim lblhtlarge As Single = 5.5, TtlFont, TextFont2 As Font, rowht As Single
         TtlFont = New Font("Arial", 10, FontStyle.Regular)
@@ -711,7 +715,9 @@ Public Class frmModSec
         e.Graphics.DrawRectangle(AxPen, xN, yN, lblhtlarge, LblY - yN)
         AxPen.Dispose()
         TtlFont.Dispose()
+        TextFont2.Dispose()
         helv18.Dispose()
+        helv14.Dispose()
         helv12.Dispose()
     End Sub
     Private Function GetMinElev() As Single
@@ -821,11 +827,14 @@ Public Class frmModSec
         Next
     End Sub
     ''' <summary>
-    ''' Each call replaces the box image with a new bitmap of the box's outer size.
+    ''' Each call replaces the box image with a new bitmap of the box's outer size, and disposes the
+    ''' one it replaces.
     ''' </summary>
     Private Function GetGraphicsObject() As Graphics
         Dim image As New Bitmap(picGeoSec.Width, picGeoSec.Height)
+        Dim replaced As Image = picGeoSec.Image
         picGeoSec.Image = image
+        If replaced IsNot Nothing Then replaced.Dispose()
         Dim g As Graphics = Graphics.FromImage(image)
         GetGraphicsObject = g
     End Function

@@ -1323,6 +1323,8 @@ Public Class frmPlotTD
             GreyPen.Dispose()
             BlkPen.Dispose()
             GrnPen.Dispose()
+            RedPen.Dispose()
+            graph.Dispose()
 
         ElseIf RegressionComputed Then
             Dim NumLin As Integer
@@ -2164,6 +2166,8 @@ Public Class frmPlotTD
         End If
 
         If Not (WriteReport) Then
+            Ps.Dispose() : BlkPen.Dispose() : GrnPen.Dispose()
+            FontTitle.Dispose() : TickFont.Dispose() : LabelFont.Dispose()
             Exit Sub
         End If
 
@@ -2491,8 +2495,10 @@ Public Class frmPlotTD
     Private Function GetGraphicsObject() As Graphics
 
         Dim result As New Bitmap(picTD.Width, picTD.Height)
+        Dim replaced As Image = picTD.Image
         ' Put bmp into Picture
         picTD.Image = result
+        If replaced IsNot Nothing Then replaced.Dispose()
         Dim graph As Graphics = System.Drawing.Graphics.FromImage(result)
         ' return graphics object
         Return graph

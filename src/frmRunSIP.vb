@@ -328,6 +328,8 @@ Partial Public Class frmRunSIP
             e.HasMorePages = False
             intStartPosition = 0
         End If
+        printFont.Dispose()
+        format.Dispose()
 
     End Sub
 

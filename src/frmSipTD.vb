@@ -660,7 +660,8 @@ Partial Public Class frmSipTD
                                 Next n
                                 x2 = xOrg + .Width * (xsp(r, s) - MinDist) / OffsetRange
                                 y2 = OffsetScale
-                                Graph.DrawLine(FirstArrival, x1, y1, x2, y2)
+                                ' With no kept geophone, m passed the last one and there is no line.
+                                If m <= nnPhns(s) Then Graph.DrawLine(FirstArrival, x1, y1, x2, y2)
                                 ShotPt = New Point(CType(x2 - delx, Integer), CType(y2 - delx, Integer))
                                 Graph.FillRectangle(Brushes.Red, New Rectangle(ShotPt, ShotSize))
                                 For n = 1 To nnPhns(s)
@@ -801,6 +802,8 @@ Partial Public Class frmSipTD
         Graph.Dispose()                                                                 ' Release memory.
         SubtendingArrival.Dispose()
         BrokenArrival.Dispose()
+        FirstArrival.Dispose()
+        SuccessiveArrival.Dispose()
 
         ' Restore the positions to feet. This must mirror the division at the start of this
         ' routine, array for array.
@@ -1126,9 +1129,11 @@ Partial Public Class frmSipTD
                                     yb2 = yoD
                                 End If
                             Next m
+                            ' The line runs from the last kept geophone, if any, to the shot point.
+                            xoD = xb2 : yoD = yb2
                             xb2 = xs1 + xAxisIN * (xsp(r, n) - MinDist) / OffsetRange
                             yb2 = ys1
-                            e.Graphics.DrawLine(FirstArrival, xb2, yb2, xoD, yoD)
+                            If s <= nnPhns(n) Then e.Graphics.DrawLine(FirstArrival, xb2, yb2, xoD, yoD)
                             xBl = xb2 - BoxOff
                             yBl = yb2 - BoxOff
                             e.Graphics.FillRectangle(Brushes.Red, xBl, yBl, xBox, yBox)
@@ -1268,6 +1273,8 @@ Partial Public Class frmSipTD
                     Next m
                 Next n
             End If
+            Axis.Dispose() : FirstArrival.Dispose() : SuccessiveArrival.Dispose() : BrokenArrival.Dispose()
+            GraphFont.Dispose() : AxisFont.Dispose() : TickFont.Dispose()
             Exit Sub
         End If
 
@@ -1408,7 +1415,9 @@ Partial Public Class frmSipTD
         ' *********************************************************************************************************************************
 
         Dim iObj As New Bitmap(picTD.Width, picTD.Height)
+        Dim replaced As Image = picTD.Image
         picTD.Image = iObj
+        If replaced IsNot Nothing Then replaced.Dispose()
         Dim g As Graphics = Graphics.FromImage(iObj)
 
         Return g
