@@ -36,8 +36,10 @@ Public Class PlotTests
             Invoke(f.picTD, {New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0)})
     End Sub
 
-    <Fact>
-    Public Sub PlotShowsTheSelectedShotsOfBothSpreads()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub PlotShowsTheSelectedShotsOfBothSpreads(ByVal afterAllBox As Boolean)
         MakeTwoSpreadSurvey()
         Plot(Sub(f)
                  For k = 1 To 12
@@ -48,25 +50,17 @@ Public Class PlotTests
                  Next
              End Sub,
              Sub(f)
-                 DirectCast(f.frameSprd1.Controls(0), CheckBox).Checked = True
-                 DirectCast(f.frameSprd2.Controls(1), CheckBox).Checked = True
-             End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub ShotsUntickedAfterTheAllBoxStayUntickedAndAreNotPlotted()
-        MakeTwoSpreadSurvey()
-        Plot(Sub(f)
-                 For k = 1 To 12
-                     Assert.True(Drawn(f, Spot(f, 1, k, 1)))
-                     Assert.Equal(Drawing.Point.Empty, Spot(f, 2, k, 1))
-                 Next
-             End Sub,
-             Sub(f)
-                 f.chkAllSprds.Checked = True
-                 DirectCast(f.frameSprd2.Controls(0), CheckBox).Checked = False
-                 ' As when the user comes back from another window.
-                 Raise(f, "OnActivated", EventArgs.Empty)
+                 If afterAllBox Then
+                     ' The other shots are unticked after the all box, then the form is activated
+                     ' again, as when the user comes back from another window.
+                     f.chkAllSprds.Checked = True
+                     DirectCast(f.frameSprd1.Controls(1), CheckBox).Checked = False
+                     DirectCast(f.frameSprd2.Controls(0), CheckBox).Checked = False
+                     Raise(f, "OnActivated", EventArgs.Empty)
+                 Else
+                     DirectCast(f.frameSprd1.Controls(0), CheckBox).Checked = True
+                     DirectCast(f.frameSprd2.Controls(1), CheckBox).Checked = True
+                 End If
              End Sub)
     End Sub
 
