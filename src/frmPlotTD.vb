@@ -300,13 +300,13 @@ Public Class frmPlotTD
     End Sub
 
 
-    ''' <summary>
-    ''' Each change writes straight into the shared arrays at the indices saved by the last
-    ''' right-click. Val turns empty or non-numeric text into 0. Nothing is redrawn until Replot.
-    ''' </summary>
     ' True while a right click fills the edit boxes, whose rounded text must not be written back.
     Private Filling As Boolean
 
+    ''' <summary>
+    ''' Each change by the user writes straight into the shared arrays at the indices saved by the
+    ''' last right-click. Val turns empty or non-numeric text into 0. Nothing is redrawn until Replot.
+    ''' </summary>
     Private Sub editOffset_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editOffset.TextChanged
         ' PhnX has no shot index, so this moves the geophone for every shot of the spread.
         If Not Filling Then PhnX(kk, mm) = Val(editOffset.Text)
