@@ -7,9 +7,9 @@ Public Class RunSipTests
     Private Shared ReadOnly OutFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "srim-runsip-test.out")
 
     ''' <summary>nS spreads of 12 geophones (or phones(s - 1)) with forward, centre and reverse shots over a refractor 20 ft down (1500 over 6000 ft/s), or in metres 6 m down (500 over 2000 m/s).</summary>
-    Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean, Optional ByVal phones() As Integer = Nothing)
+    Private Shared Sub Survey(ByVal nS As Integer, ByVal metric As Boolean, Optional ByVal phones() As Integer = Nothing, Optional ByVal shots As String = "FLR")
         Dim v1 = If(metric, 500.0, 1500.0), v2 = If(metric, 2000.0, 6000.0), depth = If(metric, 6.0, 20.0)
-        MakeSurvey(nS, 12, If(metric, 5, 20), "FLR", {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric, True, phones)
+        MakeSurvey(nS, 12, If(metric, 5, 20), shots, {v1, v2}, {0, 2000 * depth * Math.Sqrt(1 - (v1 / v2) ^ 2) / v1}, metric, True, phones)
     End Sub
 
     ''' <summary>Runs SIP from the main window for all spreads at the exit point (3 or 6), full or brief, then hands frmRunSIP to check before it closes.</summary>
@@ -40,14 +40,14 @@ Public Class RunSipTests
         Return text
     End Function
 
-    ''' <summary>The depths of the "Smoothed position" tables (shot points and geophones).</summary>
-    Private Shared Function Depths(ByVal listing As String) As List(Of Double)
+    ''' <summary>The depths of the "Smoothed position" tables (shot points and geophones), in the column of layer, the deepest.</summary>
+    Private Shared Function Depths(ByVal listing As String, Optional ByVal layer As Integer = 2) As List(Of Double)
         Dim result As New List(Of Double), inTable = False
         For Each line In listing.Split(ControlChars.Lf)
             If line.Contains("Smoothed position") Then inTable = True
             If line.Contains("Velocities used") Then inTable = False
             Dim w = line.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-            If inTable AndAlso w.Length = 5 AndAlso IsNumeric(w(3)) Then result.Add(Val(w(3)))
+            If inTable AndAlso w.Length = 2 * layer + 1 AndAlso IsNumeric(w(2 * layer - 1)) Then result.Add(Val(w(2 * layer - 1)))
         Next
         Return result
     End Function
@@ -196,6 +196,36 @@ Public Class RunSipTests
         Dim d = Depths(shown)
         Assert.Equal(first + second + 6, d.Count)
         AssertNear(20, d, 0.5)
+    End Sub
+
+    ''' <summary>Off-end shots, right of spread 1's last end shot and left of spread 2's first, are corrected as those end shots are, for the 20 ft of layer 1 (13.3 ms).</summary>
+    <Fact>
+    Public Sub OffEndShotsAreCorrectedAsTheirSpreadsEndShots()
+        Survey(2, False, Nothing, "FLRO|OFLR")
+        Dim shown = Listing(6, True)
+        Dim corr = shown.Split(ControlChars.Lf).Where(Function(l) l.Contains("Corr T")).
+            SelectMany(Function(l) l.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries).Skip(3)).Select(Function(w) Val(w)).ToList()
+        Assert.Equal(8, corr.Count)
+        AssertNear(13.3, corr, 0.5)
+        AssertNear(20, Depths(shown), 0.5)
+    End Sub
+
+    <Fact>
+    Public Sub DippingThirdRefractorIsFoundUnderEveryShotAndGeophone()
+        ' 20 ft at 1500 over 45 ft at 5000 ft/s (at x = 260) over 15000 ft/s, its top dipping 0.1 ft per ft: each
+        ' layer-3 arrival is later by the delay of the extra layer-2 thickness under its geophone and its shot.
+        Dim ti = Function(h As Double, v As Double, vBelow As Double) 2000 * h * Math.Sqrt(1 - (v / vBelow) ^ 2) / v
+        MakeSurvey(1, 12, 40, "FR", {1500, 5000, 15000}, {0, ti(20, 1500, 5000), ti(20, 1500, 15000) + ti(45, 5000, 15000)}, False, True)
+        For j = 1 To 2
+            For k = 1 To 12
+                If PhnLay(k, j, 1) = 3 Then ArrTm(k, j, 1) = CSng(Math.Round(ArrTm(k, j, 1) + (ti(0.1 * (PhnX(k, 1) - 260), 5000, 15000) + ti(0.1 * (SpX(j, 1) - 260), 5000, 15000)) / 2, 2))
+            Next
+        Next
+        Dim x = {SpX(1, 1), SpX(2, 1)}.Concat(Enumerable.Range(1, 12).Select(Function(k) PhnX(k, 1)))
+        Dim d = Depths(Listing(6, True), 3)
+        Assert.Equal(14, d.Count)
+        ' The refractor is 65 ft down at x = 260, so 39 + 0.1 x.
+        AssertNear(39, d.Zip(x, Function(depth, at) depth - 0.1 * at).ToList(), 1)
     End Sub
 
     <Fact>

@@ -7,7 +7,8 @@ Public Module SurveyTestData
     ''' nSpreads spreads laid end to end, each of nPhones geophones dx apart, or of phones(s - 1)
     ''' where given (none more than nPhones); a spread's geophones lie at x0 + dx, x0 + 2 * dx ...,
     ''' x0 being where the spread before it ends, ground flat at elevation 100. shotTypes gives
-    ''' each spread's shot points: "F" one dx before the first geophone, "L" halfway between the middle two, "R" one dx after the last. Layer n has
+    ''' each spread's shot points: "F" one dx before the first geophone, "L" halfway between the middle two, "R" one dx after the last,
+    ''' "O" off the end, half a spread before "F", or after "R" once "F" is given (split by "|", spread s takes part s, or the last). Layer n has
     ''' velocity v(n - 1) (units/s) and intercept time ti(n - 1) (ms); each arrival time is the first
     ''' of them, rounded to 0.01 ms as a user types it, and its geophone is assigned that layer, or
     ''' layer 0 when assign is False.
@@ -16,7 +17,7 @@ Public Module SurveyTestData
                           ByVal v() As Double, ByVal ti() As Double,
                           Optional ByVal metric As Boolean = True, Optional ByVal assign As Boolean = True,
                           Optional ByVal phones() As Integer = Nothing)
-        Dim nShot = shotTypes.Length
+        Dim kinds = shotTypes.Split("|"c), nShot = kinds.Max(Function(t) t.Length)
         nSprds = nSpreads : nsp = nShot : nps = nPhones : nLay = v.Length : nv = 0
         ProjName = "Test survey" : Units = If(metric, "M", "E") : xtrue = 0 : ExitPt = 3 : iplot = 1
         Dlbl = If(metric, " m", " ft") : Vlbl = If(metric, " m/s", " ft/s")
@@ -31,18 +32,19 @@ Public Module SurveyTestData
         Dim x0 = 0.0
         For s = 1 To nSpreads
             Dim spreadPhones = If(phones Is Nothing, nPhones, phones(s - 1))
-            nPhns(s) = spreadPhones : nShts(s) = nShot : SprdSym(s) = CStr(s)
-            For j = 1 To nShot
-                Dim type = shotTypes.Substring(j - 1, 1)
+            Dim types = kinds(Math.Min(s, kinds.Length) - 1)
+            nPhns(s) = spreadPhones : nShts(s) = types.Length : SprdSym(s) = CStr(s)
+            For j = 1 To types.Length
+                Dim type = types.Substring(j - 1, 1)
                 ShtSym(j, s) = ChrW(64 + j) : ShtType(j, s) = type : SpElv(j, s) = 100
-                SpX(j, s) = x0 + dx * If(type = "F", 0, If(type = "R", spreadPhones + 1, (spreadPhones + 1) / 2))
+                SpX(j, s) = x0 + dx * If(type = "F", 0, If(type = "R", spreadPhones + 1, If(type = "O", If(jaa(s) = 0, -spreadPhones / 2, 1.5 * spreadPhones + 1), (spreadPhones + 1) / 2)))
                 jccc(j, s) = If(type = "F", 1, If(type = "R", 2, 0))
                 If jccc(j, s) = 1 Then jaa(s) = j
                 If jccc(j, s) = 2 Then jbb(s) = j
             Next
             For k = 1 To spreadPhones
                 PhnElv(k, s) = 100 : PhnX(k, s) = x0 + k * dx
-                For j = 1 To nShot
+                For j = 1 To types.Length
                     Dim d = Math.Abs(PhnX(k, s) - SpX(j, s))
                     Dim times = Enumerable.Range(0, v.Length).Select(Function(n) ti(n) + d / v(n) * 1000).ToList()
                     ArrTm(k, j, s) = CSng(Math.Round(times.Min(), 2))
