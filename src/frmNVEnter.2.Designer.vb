@@ -1,4 +1,0 @@
-Partial Class frmNVEnter
-    Inherits System.Windows.Forms.Form
-
-End Class
