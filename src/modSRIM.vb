@@ -2,8 +2,7 @@ Option Strict Off
 Option Explicit On
 Module modSRIM
 	
-	'UPGRADE_NOTE: Main / Sub Main() was upgraded to Class1.Main(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="A9E4979A-37FA-4718-9994-97DD76ED70A7"'
-	Public Class Class1
+	Public Class Program
 		
 		' Pass control to Main procedure when Timer runs out.
 		
