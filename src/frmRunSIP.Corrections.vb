@@ -4,17 +4,17 @@ Partial Public Class frmRunSIP
     Inherits System.Windows.Forms.Form
     Private Sub elcor(ByRef tani As Single, ByRef xvv As Single, ByRef xhv As Single, ByRef xsg As Single, ByRef esg As Single, ByRef ad As Single, ByRef bd As Single, ByRef i As Integer, ByRef xtc As Single, ByRef xxc As Single, ByRef xxint As Single, ByRef xeint As Single)
         'xsg=x of g, esg=elev of g, ad=bb for line AA'
-        Dim tan_renamed As Single
-        tan_renamed = tani
+        Dim tana As Single
+        tana = tani
         If i = 2 Then
-            tan_renamed = -tan_renamed
+            tana = -tana
         End If
         Dim da As Single
-        ' da is the negative reciprocal of tan(a + b), with tan a = tan_renamed and tan b = bd, so
+        ' da is the negative reciprocal of tan(a + b), with tan a = tana and tan b = bd, so
         ' the path from the group runs normal to a line turned by that angle from AA. For i = 2
         ' the angle is mirrored. If da equals bd the two lines are parallel and the intersection
         ' has no finite value.
-        da = (1.0 - tan_renamed * bd) / (-tan_renamed - bd)
+        da = (1.0 - tana * bd) / (-tana - bd)
         Dim ba As Single
         ba = esg - da * xsg
         xxint = (ad - ba) / (da - bd)
@@ -43,11 +43,11 @@ Partial Public Class frmRunSIP
         ybar = 0
         Dim i As Integer
         For i = k1 To k2
-            xbar = CSng(xbar + xg(i, m))
-            ybar = CSng(ybar + 1)
+            xbar = xbar + xg(i, m)
+            ybar = ybar + 1
         Next i
 
-        xmean = CSng(xbar / ybar)
+        xmean = xbar / ybar
         xbar = 0
         ybar = 0
         For i = k1 To k2
@@ -63,7 +63,7 @@ Partial Public Class frmRunSIP
     End Sub
     Private Sub ave(ByRef X1 As Single, ByRef X2 As Single, ByRef l2 As Integer, ByRef pa As Single, ByRef ea As Single)
         Dim pt, et, Y1, Y2, dX, pbar, ebar, n As Single
-        Dim iXtal, iSpr, m, i As Integer
+        Dim iShot, iSpr, m, i As Integer
         ' jn and kn are local so that a caller looping over its own spread keeps its counts.
         Dim j, jn, kn As Integer
         pbar = 0
@@ -77,19 +77,19 @@ TOP:
         For iSpr = 1 To nnSprds
             jn = nnShts(iSpr) 'set at run time
             kn = nnPhns(iSpr)
-            For iXtal = 1 To jn
+            For iShot = 1 To jn
                 j = 1
-30:             If ers2(iXtal, iSpr, m, j) = 0 Or krs2(iXtal, iSpr, m, j) <> ibl Then GoTo 40
-                et = ers2(iXtal, iSpr, m, j)
-                pt = prs2(iXtal, iSpr, m, j)
+30:             If ers2(iShot, iSpr, m, j) = 0 Or krs2(iShot, iSpr, m, j) <> ibl Then GoTo 40
+                et = ers2(iShot, iSpr, m, j)
+                pt = prs2(iShot, iSpr, m, j)
                 GoTo 55
 40:             If j = 2 Then GoTo 50
 45:             j = 2
                 GoTo 30
 50:             i = 1
-52:             If lg(i, iXtal, iSpr) <> l2 Or erg(i, iXtal, iSpr) = 0 Or krg(i, iXtal, iSpr) <> ibl Then GoTo BOT
-                et = erg(i, iXtal, iSpr)
-                pt = prg(i, iXtal, iSpr)
+52:             If lg(i, iShot, iSpr) <> l2 Or erg(i, iShot, iSpr) = 0 Or krg(i, iShot, iSpr) <> ibl Then GoTo BOT
+                et = erg(i, iShot, iSpr)
+                pt = prg(i, iShot, iSpr)
                 j = 3
                 GoTo 55
 BOT:            i = i + 1
@@ -98,7 +98,7 @@ BOT:            i = i + 1
 55:             If pt < Y1 Or pt >= Y2 Then GoTo 80
 70:             pbar = pbar + pt
                 ebar = ebar + et
-                n = CSng(n + 1)
+                n = n + 1
 80:             Select Case j
                     Case 1
                         GoTo 45
@@ -107,7 +107,7 @@ BOT:            i = i + 1
                     Case 3
                         GoTo BOT
                 End Select
-60:         Next iXtal
+60:         Next iShot
         Next iSpr
         If n = 0 Then
             pa = 0
@@ -120,8 +120,8 @@ BOT:            i = i + 1
         ' and the widening cannot run a second time.
         If n <= 2 And l2 > 2 And X1 = Y1 Then GoTo 75
         '.....Average the values of p and e between lay boundaries
-        pa = CSng(pbar / n)
-        ea = CSng(ebar / n)
+        pa = pbar / n
+        ea = ebar / n
         Return
 75:
         dX = Y2 - Y1
@@ -152,7 +152,7 @@ BOT:            i = i + 1
             For kg = j To k
                 If lg(kg, i, m) <> ka Then GoTo 10
                 ebj = ebj + prg(kg, i, m)
-                pbk = CSng(pbk + 1)
+                pbk = pbk + 1
                 '.....Add terms to sum for grain shifts to spread shift
 10:         Next kg
             ' And binds tighter than Or: the shot is skipped either when jjoff = 0 and i < ja(m),
@@ -160,7 +160,7 @@ BOT:            i = i + 1
             ' into pa, and left-side geophones with index-1 records into ya.
             If jjoff = 0 And i < ja(m) Or krs2(i, m, l1, 1) <> ibl Then GoTo 30
             pbj = pbj + prs2(i, m, l1, 1)
-            ebk = CSng(ebk + 1)
+            ebk = ebk + 1
 30:
             If kl(i, m) = 0 Then GoTo 20
             kends(ka, m, i, 1, kl(i, m), j, k)
@@ -169,11 +169,11 @@ BOT:            i = i + 1
             For kg = j To k
                 If lg(kg, i, m) <> ka Then GoTo 5
                 pbj = pbj + prg(kg, i, m)
-                ebk = CSng(ebk + 1) '....Add terms to sum for grain shifts to spread
+                ebk = ebk + 1 '....Add terms to sum for grain shifts to spread
 5:          Next kg
             If jjoff = 0 And i > jb(m) Or krs2(i, m, l1, 2) <> ibl Then GoTo 20
             ebj = ebj + prs2(i, m, l1, 2)
-            pbk = CSng(pbk + 1) '....Add terms to sum for grain shifts to spread
+            pbk = pbk + 1 '....Add terms to sum for grain shifts to spread
 20:     Next i
         ' With fewer than two points in total, xb stays 0 and nothing is changed.
         If pbk + ebk < 2 Then Return
@@ -198,13 +198,13 @@ BOT:            i = i + 1
                 a = prg(kg, i, m) - pa
                 ebj = ebj + a * erg(kg, i, m)
                 b = CSng(b + a ^ 2)
-                pbk = CSng(pbk + 1) 'Add terms to sum for grain shifts to spread
+                pbk = pbk + 1 'Add terms to sum for grain shifts to spread
 110:        Next kg
             If jjoff = 0 And i < ja(m) Or krs2(i, m, l1, 1) <> ibl Or ya = 0 Then GoTo 301
             a = prs2(i, m, l1, 1) - ya
             pbj = pbj + a * ers2(i, m, l1, 1)
             b2 = CSng(b2 + a ^ 2)
-            ebk = CSng(ebk + 1)
+            ebk = ebk + 1
 301:
             If kl(i, m) = 0 Then GoTo 220
             kends(ka, m, i, 1, kl(i, m), j, k) 'Left layers
@@ -214,13 +214,13 @@ BOT:            i = i + 1
                 a = prg(kg, i, m) - ya
                 pbj = pbj + a * erg(kg, i, m)
                 b2 = CSng(b2 + a ^ 2)
-                ebk = CSng(ebk + 1) '....Add terms to sum for grain shifts to spread
+                ebk = ebk + 1 '....Add terms to sum for grain shifts to spread
 50:         Next kg
             If jjoff = 0 And i > jb(m) Or krs2(i, m, l1, 2) <> ibl Or pa = 0 Then GoTo 220
             a = prs2(i, m, l1, 2) - pa
             ebj = ebj + a * ers2(i, m, l1, 2)
             b = CSng(b + a ^ 2)
-            pbk = CSng(pbk + 1) '....Add terms to sum for grain shifts to spread
+            pbk = pbk + 1 '....Add terms to sum for grain shifts to spread
 220:
         Next i
         If pbk + ebk < 2 Then Return
@@ -234,7 +234,7 @@ BOT:            i = i + 1
         ' This is the count-weighted mean of the two fitted slopes. For example, 3 points at 0.2
         ' and 1 point at 0.6 give 0.3. The result is replaced by slope when idip is set, then
         ' clamped to ±blim.
-        xb = CSng((pbk * ad + ebk * bd) / (pbk + ebk))
+        xb = (pbk * ad + ebk * bd) / (pbk + ebk)
         If idip <> 0 Then xb = slope
         If xb > blim Then xb = blim
         If xb < -blim Then xb = -blim
@@ -359,15 +359,15 @@ BOT:            i = i + 1
                     Else
                         ' There are 3.280839895 feet per metre, so 100 m becomes 328.08 ft. Any
                         ' Units value other than "E" is converted.
-                        eg(j, k) = CSng(PhnElv(j, ns) * 3.280839895)
-                        xg(j, k) = CSng(PhnX(j, ns) * 3.280839895)
-                        yg(j, k) = CSng(PhnY(j, ns) * 3.280839895)
+                        eg(j, k) = CSng(PhnElv(j, ns) * CONVERT)
+                        xg(j, k) = CSng(PhnX(j, ns) * CONVERT)
+                        yg(j, k) = CSng(PhnY(j, ns) * CONVERT)
                     End If
                 Next j
                 'Shts...
                 xxshift(k) = xshift(ns)
                 If Units = "M" Then
-                    xxshift(k) = CSng(xshift(ns) * 3.280839895)
+                    xxshift(k) = CSng(xshift(ns) * CONVERT)
                 End If
                 For i = 1 To nnShts(k)
                     nShtSym(i, k) = ShtSym(i, ns)
@@ -381,10 +381,10 @@ BOT:            i = i + 1
                         ysp(i, k) = SpY(i, ns)
                         zsp(i, k) = SpZ(i, ns)
                     Else
-                        esp(i, k) = CSng(SpElv(i, ns) * 3.280839895)
-                        xsp(i, k) = CSng(SpX(i, ns) * 3.280839895)
-                        ysp(i, k) = CSng(SpY(i, ns) * 3.280839895)
-                        zsp(i, k) = CSng(SpZ(i, ns) * 3.280839895)
+                        esp(i, k) = CSng(SpElv(i, ns) * CONVERT)
+                        xsp(i, k) = CSng(SpX(i, ns) * CONVERT)
+                        ysp(i, k) = CSng(SpY(i, ns) * CONVERT)
+                        zsp(i, k) = CSng(SpZ(i, ns) * CONVERT)
                     End If
                     For j = 1 To nnPhns(k)
                         ta(j, i, k) = ArrTm(j, i, ns)
@@ -398,8 +398,8 @@ BOT:            i = i + 1
                     Else
                         ' Velocities are scaled by the same factor, while arrival times keep their
                         ' units.
-                        vva(k, m) = CSng(Ovva(ns, m) * 3.280839895)
-                        vha(k, m) = CSng(Ovha(ns, m) * 3.280839895)
+                        vva(k, m) = CSng(Ovva(ns, m) * CONVERT)
+                        vha(k, m) = CSng(Ovha(ns, m) * CONVERT)
                     End If
                 Next m
             End If

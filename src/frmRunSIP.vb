@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports System.IO
 Partial Public Class frmRunSIP
     Inherits System.Windows.Forms.Form
     'frmRunSIP.vb - Allows the user to view a finished OUTPUT file.  Also prints the file
@@ -230,7 +228,7 @@ Partial Public Class frmRunSIP
         strMessage = strMessage & "setting, you may cancel the print job.  Do you wish to continue?"
         Choice = MessageBox.Show(strMessage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
         'If we don't wish to continue, then return
-        If Choice = 7 Then
+        If Choice = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
         PrintDoc.DefaultPageSettings.Landscape = True
@@ -240,9 +238,9 @@ Partial Public Class frmRunSIP
         PlotType = "TD"
 
         'Show the Axes dimension dialog to adjust the plot and permit printing
-        Dim DCW As New frmAxesDim
+        Dim frmAxesDimForm As New frmAxesDim
 
-        DCW.ShowDialog()
+        frmAxesDimForm.ShowDialog()
 
         'If we are cancelling, reset the chkerr flag and exit the sub
         If ChkErr Then
@@ -267,8 +265,8 @@ Partial Public Class frmRunSIP
                     Exit Sub
             End Select
 
-        Catch InvalidPrinterException As Exception
-            MessageBox.Show("Print operation failed!" & vbNewLine & InvalidPrinterException.Message, "Printing Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Catch ex As Exception
+            MessageBox.Show("Print operation failed!" & vbNewLine & ex.Message, "Printing Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Exit Sub
 
@@ -335,18 +333,18 @@ Partial Public Class frmRunSIP
 
     'Handles plotting the SIP TD curve
     Private Sub cmdPltTD_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPltTD.Click
-        Dim PGF As New frmSipTD
+        Dim frmSipTDForm As New frmSipTD
 
-        PGF.ShowDialog()
+        frmSipTDForm.ShowDialog()
         Exit Sub
 
     End Sub
 
     'Handles plotting the SIP section-by-section report
     Private Sub cmdPltSec_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPltSec.Click
-        Dim PDet As New frmModSec
+        Dim frmModSecForm As New frmModSec
 
-        PDet.ShowDialog()
+        frmModSecForm.ShowDialog()
 
     End Sub
 
