@@ -135,21 +135,20 @@ Partial Public Class frmRunSIP
         Dim k1, kg1, kg2, k2, k3, k4 As Integer
         Dim mk() As Integer, mn() As Integer, kk2, ncount, j1, j2 As Integer
         Dim str1$, str2$, str3$, str4$, str5$
-        Dim n1, n2, ll, kl, iptrace As Integer
+        Dim n1, n2, ll, kl As Integer
 		Dim k0, m0, nn, k10, k20, i1, i2 As Integer
 
 		' Index 0 is unused. mk and mn hold phone indexes 1..nnPhns(j), and 0 means the spread has
 		' no defined point on level L.
 		ReDim mk(nnSprds), mn(nnSprds)
 		
-		iptrace = 1
 		
 		'   find where a phone point first appears on each level,
 		'   then for each spread see if there are gaps
 		'   further along the spread that need to be taken care of:
 		'   fill them in with a horizontal interpolation.
 		
-        For j = iptrace To nnSprds
+        For j = 1 To nnSprds
             kn = nnPhns(j)
             For k = 1 To kn
                 ' A zero trp marks a phone point with no value on this level. If k > kn after this

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports VB = Microsoft.VisualBasic
 Partial Public Class frmRunSIP
 	Inherits System.Windows.Forms.Form
 	''' <summary>
@@ -291,7 +290,7 @@ loop1:
                     PrintLine(2)
                     Dim strTemp As String = ("Velocity inversion, layer " & l1.ToString & " and layer " & l2.ToString & "; computation halted!")
                     PrintLine(2, strTemp)
-                    MessageBox.Show(CStr(strTemp), "Computation Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show(strTemp, "Computation Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     begin = "y"
                     Exit Sub
                 End If
@@ -868,7 +867,7 @@ loop1:
     ''' </summary>
     Private Sub hobv(ByVal L As Integer, ByVal nprint As Integer)
         Dim i, j, k, m, k1, k2 As Integer
-        Dim n, sumA, sumB, xav, tav, dev, s, ssum As Single
+        Dim n, sumA, sumB, xav, dev, s, ssum As Single
         Dim dx(nnps), dt(nnps) As Single
 
         vhob(L) = 0 : phob(L) = 0 : ssum = 0
@@ -896,7 +895,6 @@ loop1:
                     Next k
                     If n < 2 Then Continue For
                     xav = sumA / n
-                    tav = sumB / n
                     sumA = 0 : sumB = 0
                     For k = k1 To k2
                         If lg(k, i, m) = L And lg(k, j, m) = L Then

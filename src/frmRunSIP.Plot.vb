@@ -1,25 +1,22 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports FarPoint.Win.Spread
 Partial Public Class frmRunSIP
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub Plot(ByRef igoto As Integer)
 		Dim e, axdat, a As Single
 		Dim jfst, ltpt, jpt, ko, ibs1 As Integer
-		Dim sl, sl2, holdx, xext, wt As Single
+		Dim sl, sl2, holdx, xext As Single
 		Dim rv1, elmax, rdmd As Single
 		Dim i, lspt, ie, iw As Integer
 		Dim jlst, je, lNd2, h, jg As Integer
-		Dim lxpt, j, i1x, be, lNd, kms As Integer
+		Dim lxpt, j, be, lNd, kms As Integer
 		Dim jl, ltpt2, ll, l As Integer
 		Dim lppt As Integer
 		Dim iscale(11) As Integer
 		Dim iev As Integer
 		Dim sp0, sp1 As String
 		Dim lyr, jy, kev, isp, pd, LNND As Integer
-		Dim skey As String
 		Dim pt, qt, qv2, vt, sthgt, ltdat, lxdat As Single
 		Dim lplot(1680) As Single
 		Dim ersort(1680) As Single
@@ -337,7 +334,6 @@ Partial Public Class frmRunSIP
 		PrintLine(2, "     t                                                                                                                 a")
 		PrintLine(2, "                                                                                                                       d  ")
 		Print(2, SPC(1))
-		skey = Space(10)
 		For lspt = 1 To 11
 			If lspt < 11 Then Print(2, iscale(lspt).ToString("#########0")) Else PrintLine(2, iscale(lspt).ToString("#########0"))
 		Next lspt
@@ -577,8 +573,7 @@ Partial Public Class frmRunSIP
 			be = 1
 			' Adding escale moves the ">" one column above the surface point, since each column is
 			' escale feet.
-			wt = eg(l, isp) + escale
-			Call setip(wt, rdmd, ">")
+			Call setip(eg(l, isp) + escale, rdmd, ">")
 			rv1 = eg(l, isp)
 			sthgt = xg(l, isp)
 			For lppt = 1 To ln
