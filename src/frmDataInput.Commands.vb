@@ -13,7 +13,7 @@ Partial Public Class frmDataInput
         Ret = 0
         ' Val reads only the leading number, so blank or non-numeric text gives 0 and falls into
         ' an invalid branch, while a fraction such as 2.5 passes.
-        If Val(editnSprds.Text) > 5 Then
+        If Val(editnSprds.Text) > MAXSPREADS Then
             Message = "Number of spreads exceeds MAXIMUM allowed."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
@@ -21,7 +21,7 @@ Partial Public Class frmDataInput
             Message = "An invalid number of spreads has been entered."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
-        ElseIf Val(editMaxShts.Text) > 7 Then
+        ElseIf Val(editMaxShts.Text) > MAXSHOTS Then
             Message = "Number of shot points exceeds MAXIMUM allowed."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
@@ -29,7 +29,7 @@ Partial Public Class frmDataInput
             Message = "An invalid number of shot points has been entered."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
-        ElseIf Val(editMaxPhns.Text) > 48 Then
+        ElseIf Val(editMaxPhns.Text) > MAXPHONES Then
             Message = "Number of geophones exceeds MAXIMUM allowed."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
@@ -37,7 +37,7 @@ Partial Public Class frmDataInput
             Message = "An invalid number of geophones has been entered."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1
-        ElseIf Val(editnLay.Text) > 5 Then
+        ElseIf Val(editnLay.Text) > MAXLAYERS Then
             Message = "Number of layers exceeds MAXIMUM allowed."
             MsgBox(Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Data Error")
             Ret = 1

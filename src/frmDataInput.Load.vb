@@ -75,20 +75,18 @@ Partial Public Class frmDataInput
             editNV.Text = nv.ToString("#0")
             ' nv is tested as a number, so any nonzero value enters the block.
             If nv Then
-                ' These locals shadow the module arrays of the same names, so inside this block
-                ' the module values can only be reached through modSRIM. The upper bounds are
-                ' inclusive, giving indices 0 to nSprds and 0 to nLay.
-                Dim Ovva(nSprds, nLay), Ovha(nSprds, nLay) As Object
-                Dim lnv(nv) As Object
+                ' The upper bounds are inclusive, giving indices 0 to nSprds and 0 to nLay.
+                Dim OvvaEntered(nSprds, nLay), OvhaEntered(nSprds, nLay) As Object
+                Dim lnvEntered(nv) As Object
                 For iv = 1 To nv
-                    lnv(iv) = modSRIM.lnv(iv)
+                    lnvEntered(iv) = modSRIM.lnv(iv)
                     ' Each entry of modSRIM.lnv is used as a layer index here, so it must lie
                     ' between 0 and nLay or the array access throws.
                     n = modSRIM.lnv(iv)
                     For isp = 1 To nSprds
                         ' Each stored value is scaled by 1000; for example, 0.25 becomes 250.
-                        Ovva(isp, n) = modSRIM.Ovva(isp, n) * 1000
-                        Ovha(isp, n) = modSRIM.Ovha(isp, n) * 1000
+                        OvvaEntered(isp, n) = modSRIM.Ovva(isp, n) * 1000
+                        OvhaEntered(isp, n) = modSRIM.Ovha(isp, n) * 1000
                     Next isp
                 Next iv
             End If

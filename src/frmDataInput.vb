@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Math
-
 Partial Public Class frmDataInput
     Inherits System.Windows.Forms.Form
 

@@ -219,7 +219,6 @@ Public Class frmExitPt
     End Sub
 
     Private Sub cmdSelFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSelFile.Click
-        Dim dlgres As DialogResult
         Try
 
             With SaveFileDialog
@@ -228,9 +227,7 @@ Public Class frmExitPt
 
             End With
 
-            dlgres = SaveFileDialog.ShowDialog() 'opens filedialog,and awaits user input
-
-            If dlgres = DialogResult.OK Then  'if what was pressed is Ok, proceed
+            If SaveFileDialog.ShowDialog() = DialogResult.OK Then  'opens the file dialog and proceeds if Ok was pressed
 
                 ' OutputFileName changes only on OK, so cancelling keeps the previous name.
                 OutputFileName = SaveFileDialog.FileName    'reads the filename with path

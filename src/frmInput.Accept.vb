@@ -30,33 +30,33 @@ Partial Public Class frmInput
 		' This is saved before the range check, so the shared copy holds the entered value even
 		' when the check below rejects it. It is also set before the override dialog opens.
 		Tmp_nSprds = nSprds
-		If nSprds < 1 Or nSprds > 5 Then
+		If nSprds < 1 Or nSprds > MAXSPREADS Then
 			WrnMsg = "An invalid number of spreads has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		msp = Val(editMaxShts.Text)
 		' The shot and geophone maxima fix the array bounds below, so these limits cap the size of
 		' every shared survey array.
-		If msp < 1 Or msp > 7 Then
+		If msp < 1 Or msp > MAXSHOTS Then
 			WrnMsg = "An invalid maximum number of shot points has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		nps = Val(editMaxPhns.Text)
 		' 48 phones is the largest allowed, so the phone dimension never exceeds index 48.
-		If nps < 1 Or nps > 48 Then
+		If nps < 1 Or nps > MAXPHONES Then
 			WrnMsg = "An invalid maximum number of geophones has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		nLay = Val(editnLay.Text)
 		' As with the spread count, the shared copy is set before the range check and before the
 		' override dialog opens.
 		Tmp_nLay = nLay
-		If nLay < 1 Or nLay > 5 Then
+		If nLay < 1 Or nLay > MAXLAYERS Then
 			WrnMsg = "An invalid number of layers has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		nv = Val(editNV.Text)
@@ -64,7 +64,7 @@ Partial Public Class frmInput
 		' larger than nLay.
 		If nv < 0 Or nv > nLay Then
 			WrnMsg = "An invalid number of velocity override records has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		' This shared copy is set only after nv has passed its range check.
@@ -83,19 +83,19 @@ Partial Public Class frmInput
 		' Both ends of the range are inclusive.
 		If Val(editExit.Text) < - 6 Or Val(editExit.Text) > 6 Then
 			WrnMsg = "An invalid exit point value has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		' Both ends of the range are inclusive.
 		If Val(editiPlot.Text) < 1 Or Val(editiPlot.Text) > 4 Then
 			WrnMsg = "An invalid TD plot option has been entered."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		' One of the two options has to be set, which lets the Else branch below stand for metric.
 		If optEng.Checked = False And optMet.Checked = False Then
 			WrnMsg = "Measurement units have not been selected."
-			MsgBox(WrnMsg, 48, "Warning")
+			MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 			Exit Sub
 		End If
 		'check for proper order of the spreads
@@ -120,7 +120,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -138,7 +138,7 @@ Partial Public Class frmInput
 								' i is the 1-based row of the later geophone in the pair. Str puts
 								' a leading space before a positive number.
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -154,7 +154,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -168,7 +168,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -183,7 +183,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -197,7 +197,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -213,7 +213,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -227,7 +227,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -242,7 +242,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -256,7 +256,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -271,7 +271,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -285,7 +285,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -301,7 +301,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -315,7 +315,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -330,7 +330,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -344,7 +344,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -359,7 +359,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -373,7 +373,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -388,7 +388,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -402,7 +402,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -418,7 +418,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -432,7 +432,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 1 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -447,7 +447,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -461,7 +461,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 2 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -476,7 +476,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -490,7 +490,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 3 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -505,7 +505,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -519,7 +519,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 4 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -534,7 +534,7 @@ Partial Public Class frmInput
 							x1 = Val(.Cells(i - 2, 3).Text)
 							If x1 > x2 Then
 								WrnMsg = "In line coordinate for shot point symbol " & snm & " in spread 5 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -548,7 +548,7 @@ Partial Public Class frmInput
 							xb1 = Val(.Cells(i - 2, 1).Text)
 							If xb1 > xb2 Then
 								WrnMsg = "In line coordinate for geophone " & Str(i) & " in spread 5 is greater than next coordinate value.  Records must be arranged so that the value of the in line coordinate increases on successive records."
-								MsgBox(WrnMsg, 48, "Warning")
+								MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 								Exit Sub
 							End If
 						Next i
@@ -559,7 +559,7 @@ Partial Public Class frmInput
 		For i = 1 To nSprds
 			If Val(tabInput.TabPages(i).Controls("editnShts" & i).Text) > msp Or Val(tabInput.TabPages(i).Controls("editnPhns" & i).Text) > nps Then
 				WrnMsg = "The number of shot points or geophones of spread " & i & " exceeds the maximum entered."
-				MsgBox(WrnMsg, 48, "Warning")
+				MsgBox(WrnMsg, MsgBoxStyle.Exclamation, "Warning")
 				Exit Sub
 			End If
 		Next i
@@ -642,9 +642,8 @@ Partial Public Class frmInput
 			Dlbl = " m"
 			Vlbl = " m/s"
 		End If
-		' CheckState 1 means Checked. The flag is stored inverted, so a ticked box gives xtrue =
-		' 0.
-		If chkXtrue.CheckState = 1 Then
+		' The flag is stored inverted, so a ticked box gives xtrue = 0.
+		If chkXtrue.CheckState = CheckState.Checked Then
 			xtrue = 0
 		Else
 			xtrue = 1

@@ -1,6 +1,3 @@
-Imports FarPoint.Win
-Imports FarPoint.Win.Spread.CellType
-Imports FarPoint.Win.Spread
 Partial Public Class frmInput
 	Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code"

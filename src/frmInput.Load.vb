@@ -14,13 +14,12 @@ Partial Public Class frmInput
     Private Sub frmInput_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim ii As Integer
         Dim VaTemp As New FarPoint.Win.Spread.CellType.NumberCellType
-        Dim lTemp As Integer
+        Dim lay As Integer
         Dim i As Integer
         Dim j As Integer
-        Dim TempSet(,) As Object
-        Dim VaSet(,) As Object
-        Dim RowSet() As Object
-        Dim RowNo As Integer
+        Dim OvhaEntered(,) As Object
+        Dim OvvaEntered(,) As Object
+        Dim lnvEntered() As Object
         If PrevDataInput Then
             txtProjTitle.Text = ProjName
             editnSprds.Text = nSprds.ToString("0")
@@ -70,7 +69,6 @@ Partial Public Class frmInput
             Else
                 chkXtrue.Checked = False
             End If
-            RowNo = 1
             For i = 1 To nSprds
                 editSprdSym1.Text = SprdSym(i)
                 editXshft1.Text = xshift(i).ToString("####0.#0")
@@ -79,15 +77,15 @@ Partial Public Class frmInput
             Next
             editNV.Text = nv.ToString("#0")
             If nv <> 0 Then
-                ReDim VaSet(nSprds, nLay)
-                ReDim TempSet(nSprds, nLay)
-                ReDim RowSet(nv)
+                ReDim OvvaEntered(nSprds, nLay)
+                ReDim OvhaEntered(nSprds, nLay)
+                ReDim lnvEntered(nv)
                 For j = 1 To nv
-                    RowSet(j) = lnv(j)
-                    lTemp = lnv(j)
+                    lnvEntered(j) = lnv(j)
+                    lay = lnv(j)
                     For i = 1 To nSprds
-                        VaSet(i, lTemp) = Ovva(i, lTemp) * 1000
-                        TempSet(i, lTemp) = Ovha(i, lTemp) * 1000
+                        OvvaEntered(i, lay) = Ovva(i, lay) * 1000
+                        OvhaEntered(i, lay) = Ovha(i, lay) * 1000
                     Next
                 Next
             End If
@@ -1519,6 +1517,6 @@ Partial Public Class frmInput
             Case "lblXshft"
                 Msg = "Added to the in-line coordinate of every shot point and geophone of this spread."
         End Select
-        MsgBox(Msg, 64, "Help")
+        MsgBox(Msg, MsgBoxStyle.Information, "Help")
     End Sub
 End Class

@@ -1,7 +1,3 @@
-Imports FarPoint.Win.Spread.CellType
-Imports FarPoint.Win.Spread.Model
-Imports FarPoint.Win.Spread
-Imports System.Math
 Partial Public Class frmInput
     Inherits System.Windows.Forms.Form
 
@@ -57,10 +53,6 @@ Partial Public Class frmInput
     Friend WithEvents editSlimit As System.Windows.Forms.TextBox
     Friend WithEvents editIntcpt As System.Windows.Forms.TextBox
     Friend WithEvents editSlope As System.Windows.Forms.TextBox
-    ''' <summary>
-    ''' Unlike the other fields, these four labels are Public and can be reached from outside the
-    ''' assembly. Narrowing them to Friend removes that access for any caller that relies on it.
-    ''' </summary>
     Public WithEvents lblTlimit As System.Windows.Forms.Label
     Public WithEvents lblSlimit As System.Windows.Forms.Label
     Public WithEvents lblIntcpt As System.Windows.Forms.Label

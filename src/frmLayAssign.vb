@@ -5,7 +5,7 @@ Public Class frmLayAssign
 	
 	Private Sub frmLayAssign_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 		Dim lss, nsht, T, S, J As Short
-		Dim ptr, xc As Single
+		Dim layColWidth, timeColWidth As Single
 		
 		lss = SelectSpread
 		nsht = nShts(lss)
@@ -17,9 +17,9 @@ Public Class frmLayAssign
 		sprdLayAssign.MaxCols = nsht * 2
 		
 		sprdLayAssign.Col = 1
-		xc = sprdLayAssign.ColWidth(-2)
+		timeColWidth = sprdLayAssign.ColWidth(-2)
 		sprdLayAssign.Col = 2
-		ptr = sprdLayAssign.ColWidth(-2)
+		layColWidth = sprdLayAssign.ColWidth(-2)
 		' Row 0 is the heading row, so the loop below sets headings.
 		sprdLayAssign.Row = 0
 		
@@ -28,10 +28,10 @@ Public Class frmLayAssign
 		
 		For J = 1 To sprdLayAssign.MaxCols Step 2
 			sprdLayAssign.Col = J
-			sprdLayAssign.ColWidth(-2) = xc
+			sprdLayAssign.ColWidth(-2) = timeColWidth
 			sprdLayAssign.Text = "Time"
 			sprdLayAssign.Col = J + 1
-			sprdLayAssign.ColWidth(-2) = ptr
+			sprdLayAssign.ColWidth(-2) = layColWidth
 			sprdLayAssign.Text = "Lay"
 		Next 
 		For T = 1 To sprdLayAssign.MaxRows

@@ -1,6 +1,3 @@
-Imports FarPoint.Win.Spread
-Imports FarPoint.Win.Spread.Model
-
 Partial Public Class frmNVEnter
     Inherits System.Windows.Forms.Form
 

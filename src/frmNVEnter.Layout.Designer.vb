@@ -1,14 +1,3 @@
-#Region " Imports "
-
-Imports Microsoft.VisualBasic
-Imports System
-Imports System.Drawing
-Imports System.ComponentModel
-Imports System.Data.OleDb
-Imports System.Windows.Forms
-
-#End Region
-
 Partial Public Class frmNVEnter
     Inherits System.Windows.Forms.Form
 

@@ -103,12 +103,12 @@ Public Class frmSelPlot
 
         ' Bounds are 0..5 by 0..7. Row is the spread, column is the shot, and both are used from
         ' 1, so row 0 and column 0 stay unused.
-        ReDim SelSprds(5, 7)
+        ReDim SelSprds(MAXSPREADS, MAXSHOTS)
 
         Dim x As Integer, y As Integer
 
-        For y = 1 To 5
-            For x = 1 To 7
+        For y = 1 To MAXSPREADS
+            For x = 1 To MAXSHOTS
                 SelSprds(y, x) = 0
             Next x
         Next y

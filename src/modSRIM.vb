@@ -20,7 +20,7 @@ Module modSRIM
         ''' Each tick adds one to alarmCounter; starting from 1, the fourth tick brings it to 5 and
         ''' sets exitFlag, so the splash shows for about 4 x 1000 ms = 4 seconds.
         ''' </summary>
-        Private Shared Sub TimerEventProcessor(ByVal myObject As System.Object, ByVal myEventArgs As EventArgs)
+        Private Shared Sub TimerEventProcessor(ByVal sender As System.Object, ByVal e As EventArgs)
             ' The timer is stopped on every tick and restarted only while the count is below 5, so
             ' no ticks fire after exitFlag is set.
             myTimer.Stop()
@@ -40,8 +40,8 @@ Module modSRIM
         Shared Sub Main()
             ' The handler is attached before Start so that the first tick is not missed.
             AddHandler myTimer.Tick, AddressOf TimerEventProcessor
-            Dim dftSplashScreen As New frmSplash
-            dftSplashScreen.Show()
+            Dim splash As New frmSplash
+            splash.Show()
             myTimer.Interval = 1000
             myTimer.Start()
 
@@ -51,11 +51,11 @@ Module modSRIM
                 Application.DoEvents()
             Loop
             ' The splash closes before the main window opens, so the two never show together.
-            dftSplashScreen.Close()
-            Dim dftMain As frmMain
-            dftMain = New frmMain()
+            splash.Close()
+            Dim mainWindow As frmMain
+            mainWindow = New frmMain()
             ' ShowDialog blocks until the main window closes, so Main returns only then.
-            dftMain.ShowDialog()
+            mainWindow.ShowDialog()
 
         End Sub
     End Class
