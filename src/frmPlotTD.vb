@@ -1,13 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports System.IO
-Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
-Imports System.Drawing.Text
-Imports FarPoint.Win.Spread
-Imports FarPoint.Win.Spread.Model
-Imports Microsoft.VisualBasic
 
 ''' <summary>
 ''' Form for time-distance curves of the spread and shot pairs flagged 1 in SelSprds. Data comes
@@ -20,7 +13,7 @@ Public Class frmPlotTD
     ''' Spread, shot and geophone of the last right-clicked geophone; the edit boxes write back
     ''' through these indices.
     ''' </summary>
-    Dim mm, jj, kk As Integer
+    Dim HitSprd, HitShot, HitPhn As Integer
     ''' <summary>
     ''' Pixel positions stored while plotting, for right-click hit tests. The last index is 1 for x
     ''' and 2 for y. SpXY is indexed (spread, shot) and GeoXY (spread, geophone, shot).
@@ -180,19 +173,19 @@ Public Class frmPlotTD
             TurnOffPanels()
 
             'Determine if layer numbers have been assigned
-            Dim FlagLayNum As Integer = 0
+            Dim nUnassigned As Integer = 0
             Dim iSh, iSp, iPh As Integer
             For iSp = 1 To nSprds
                 For iSh = 1 To nShts(iSp)
                     If SelSprds(iSp, iSh) = 1 Then
-                        FlagLayNum = 0
+                        nUnassigned = 0
                         For iPh = 1 To nPhns(iSp)
-                            If PhnLay(iPh, iSh, iSp) = 0 Then FlagLayNum = FlagLayNum + 1
+                            If PhnLay(iPh, iSh, iSp) = 0 Then nUnassigned = nUnassigned + 1
                         Next iPh
                         ' A selected pair whose geophones are all layer 0 stops the whole run.
                         ' Pairs with only some layer-0 geophones pass, and those geophones are
                         ' left out of the fits.
-                        If FlagLayNum = nPhns(iSp) Then
+                        If nUnassigned = nPhns(iSp) Then
                             MessageBox.Show("Layer numbers have not been assigned to travel times" & _
                             " of spread!" & iSp.ToString & ".  Regression cannot be performed.", _
                             "Missing Data", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -238,17 +231,17 @@ Public Class frmPlotTD
                 Exit Sub
             Else
                 Try
-                    Dim dialogResult1 As DialogResult
-                    Dim dialogResult2 As DialogResult
+                    Dim PageResult As DialogResult
+                    Dim PrintResult As DialogResult
                     Dim answer As DialogResult
                     Dim Copies As Integer
                     Dim Counter As Integer
                     'page setup = unnecessary unless user desires modifications to specific printer settings
                     PageSetupDialog.PageSettings = PrintDoc.DefaultPageSettings
-                    dialogResult1 = PageSetupDialog.ShowDialog
-                    If dialogResult1 = DialogResult.OK Then
+                    PageResult = PageSetupDialog.ShowDialog
+                    If PageResult = DialogResult.OK Then
                         PrintDoc.DefaultPageSettings = PageSetupDialog.PageSettings
-                    ElseIf dialogResult1 = DialogResult.Cancel Then
+                    ElseIf PageResult = DialogResult.Cancel Then
                         Exit Sub
                     End If
                     ' In portrait the printed box is fixed at 5 by 3.5 inches, so a wider distance
@@ -265,8 +258,8 @@ Public Class frmPlotTD
                     ' A fresh PrinterSettings makes the dialog open on the default printer each
                     ' time.
                     PrintDialog.PrinterSettings = New PrinterSettings
-                    dialogResult2 = PrintDialog.ShowDialog
-                    If dialogResult2 = DialogResult.OK Then
+                    PrintResult = PrintDialog.ShowDialog
+                    If PrintResult = DialogResult.OK Then
                         Copies = PrintDialog.PrinterSettings.Copies()
                         PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                         ' Each Print call raises PrintPage once and lays the whole page out again,
@@ -274,7 +267,7 @@ Public Class frmPlotTD
                         For Counter = 1 To Copies
                             PrintDoc.Print()
                         Next Counter
-                    ElseIf dialogResult2 = DialogResult.Cancel Then
+                    ElseIf PrintResult = DialogResult.Cancel Then
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -309,17 +302,17 @@ Public Class frmPlotTD
     ''' </summary>
     Private Sub editOffset_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editOffset.TextChanged
         ' PhnX has no shot index, so this moves the geophone for every shot of the spread.
-        If Not Filling Then PhnX(kk, mm) = Val(editOffset.Text)
+        If Not Filling Then PhnX(HitPhn, HitSprd) = Val(editOffset.Text)
     End Sub
 
     Private Sub editTime_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editTime.TextChanged
         ' A time of 0 removes the point from plots and fits.
-        If Not Filling Then ArrTm(kk, jj, mm) = Val(editTime.Text)
+        If Not Filling Then ArrTm(HitPhn, HitShot, HitSprd) = Val(editTime.Text)
     End Sub
 
     Private Sub editLayNum_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editLayNum.TextChanged
         ' Layer 0 marks the geophone unassigned. CInt rounds Val's result, so 2.6 becomes layer 3.
-        If Not Filling Then PhnLay(kk, jj, mm) = CInt(Val(editLayNum.Text))
+        If Not Filling Then PhnLay(HitPhn, HitShot, HitSprd) = CInt(Val(editLayNum.Text))
     End Sub
 
 
@@ -362,9 +355,9 @@ Public Class frmPlotTD
                                 e.Y <= GeoXY(Spread, Gph, Shot, 2) + GeoHit) Then
 
                                 ' The indices must be stored before the edit boxes are filled, as
-                                ' a later edit writes through mm, jj and kk. Filling keeps the
+                                ' a later edit writes through HitSprd, HitShot and HitPhn. Filling keeps the
                                 ' rounded text of the fill itself from being written back.
-                                mm = Spread : jj = Shot : kk = Gph
+                                HitSprd = Spread : HitShot = Shot : HitPhn = Gph
                                 lblSprdNum.Text = "  Spread Sym: " & SprdSym(Spread)
                                 lblGeoNum.Text = "  Geophone No: " & Gph.ToString
                                 lblSprdNum.Text = "  Spread Sym: " & SprdSym(Spread)
@@ -409,12 +402,9 @@ Public Class frmPlotTD
                 editTime.Visible = False
                 editLayNum.Visible = False
 
-                Dim NGeo, NShot As Integer
                 For Spread = 1 To nSprds
-                    NShot = nShts(Spread)
-                    For Shot = 1 To NShot
-                        NGeo = nPhns(Spread)
-                        For Gph = 1 To NGeo
+                    For Shot = 1 To nShts(Spread)
+                        For Gph = 1 To nPhns(Spread)
                             If (e.X >= GeoXY(Spread, Gph, Shot, 1) - GeoHit And _
                                 e.X <= GeoXY(Spread, Gph, Shot, 1) + GeoHit And _
                                 e.Y >= GeoXY(Spread, Gph, Shot, 2) - GeoHit And _
@@ -468,15 +458,15 @@ Public Class frmPlotTD
     ''' </summary>
     Private Sub Regression()
         Try
-            Dim MaxPhnFS As Integer
+            Dim MaxLayNum As Integer
             Dim ir As Integer
-            Dim iSp, iSh, iPh, LayNum, Segs, ialpha, iEndPhnPos As Integer
+            Dim iSp, iSh, iPh, LayNum, LastLeftPhn, nSelPairs, LastLayNum As Integer
             Dim SpType As String
             Dim N, Ns As Integer
             Dim msg As String
             Dim rt, a, a1, d As Single
             Dim XAx1stLayFl As Boolean
-            Dim r2, rxy, s2x, sx, sy, syy, Tsum, Denom As Single
+            Dim r2, rxy, s2x, Sx, sy, syy, Tsum, Denom As Single
             Dim FrmNo1stLayVel As frmLay1Vel
 
             'Assure that at least two points are defined on all segments
@@ -485,14 +475,14 @@ Public Class frmPlotTD
                 For iSh = 1 To nShts(iSp)
                     If SelSprds(iSp, iSh) = 1 Then 'selected spread
                         'find the maximum layer number
-                        MaxPhnFS = -1
+                        MaxLayNum = -1
                         For iPh = 1 To nPhns(iSp)
-                            If MaxPhnFS <= PhnLay(iPh, iSh, iSp) _
-                                        Then MaxPhnFS = PhnLay(iPh, iSh, iSp)
+                            If MaxLayNum <= PhnLay(iPh, iSh, iSp) _
+                                        Then MaxLayNum = PhnLay(iPh, iSh, iSp)
                         Next iPh
                         'Check that there is at least two geophones for
                         'each segment
-                        For LayNum = 2 To MaxPhnFS
+                        For LayNum = 2 To MaxLayNum
                             'Count number of phones which have been
                             'assigned layer number
                             N = 0
@@ -552,14 +542,14 @@ Public Class frmPlotTD
 
 100:
             'get dimensions for variable arrays
-            N = 0 : ialpha = 0
+            N = 0 : nSelPairs = 0
             For iSp = 1 To nSprds
                 For iSh = 1 To nShts(iSp)
                     If SelSprds(iSp, iSh) = 1 Then
                         If ShtType(iSh, iSp) = "L" Then
                             N = N + 1
                         End If
-                        ialpha = ialpha + 1
+                        nSelPairs = nSelPairs + 1
                     End If
                 Next iSh
             Next iSp
@@ -567,13 +557,13 @@ Public Class frmPlotTD
             ' shot and two per split shot. So it is the number of selected pairs plus the number
             ' of split shots. Example: two forward, one reverse and one split shot give 4 + 1 = 5
             ' lines. The third dimension is nLay, so no PhnLay value may exceed nLay.
-            ReDim xslope(nSprds, ialpha + N, nLay)
-            ReDim Intercept(nSprds, ialpha + N, nLay)
-            ReDim Ti(nSprds, ialpha + N, nLay)
-            ReDim R(nSprds, ialpha + N, nLay)
-            ReDim AppVel(nSprds, ialpha + N, nLay)
-            ReDim Xcross(nSprds, ialpha + N, nLay)
-            ReDim Tcross(nSprds, ialpha + N, nLay)
+            ReDim xslope(nSprds, nSelPairs + N, nLay)
+            ReDim Intercept(nSprds, nSelPairs + N, nLay)
+            ReDim Ti(nSprds, nSelPairs + N, nLay)
+            ReDim R(nSprds, nSelPairs + N, nLay)
+            ReDim AppVel(nSprds, nSelPairs + N, nLay)
+            ReDim Xcross(nSprds, nSelPairs + N, nLay)
+            ReDim Tcross(nSprds, nSelPairs + N, nLay)
 
             For iSp = 1 To nSprds
 
@@ -583,10 +573,10 @@ Public Class frmPlotTD
                 For iSh = 1 To nShts(iSp)
                     If SelSprds(iSp, iSh) = 1 Then
                         'Get last layer number
-                        iEndPhnPos = 0
+                        LastLayNum = 0
                         For iPh = 1 To nPhns(iSp)
-                            If iEndPhnPos < PhnLay(iPh, iSh, iSp) Then
-                                iEndPhnPos = PhnLay(iPh, iSh, iSp)
+                            If LastLayNum < PhnLay(iPh, iSh, iSp) Then
+                                LastLayNum = PhnLay(iPh, iSh, iSp)
                             End If
                         Next iPh
 
@@ -596,7 +586,7 @@ Public Class frmPlotTD
                             'Adjust the regression line number
                             ir = ir + 1
                             'Cycle through the layers
-                            For LayNum = 1 To iEndPhnPos
+                            For LayNum = 1 To LastLayNum
                                 Sx = 0 : sy = 0 : s2x = 0 : syy = 0
                                 rxy = 0 : Tsum = 0 : Ns = 0
                                 ' Layer 1 starts its point count at 1 because the shot point
@@ -698,13 +688,13 @@ Public Class frmPlotTD
                             Next iPh
                             'Set pattern number for geophones that bracket
                             'the split shot point location.
-                            Segs = iPh
+                            LastLeftPhn = iPh
                             'Compute regression for left hand of split shot
-                            For LayNum = 1 To iEndPhnPos
+                            For LayNum = 1 To LastLayNum
                                 Sx = 0 : sy = 0 : s2x = 0 : syy = 0
                                 rxy = 0 : Tsum = 0 : Ns = 0
                                 If LayNum = 1 Then Ns = 1
-                                For iPh = 1 To Segs
+                                For iPh = 1 To LastLeftPhn
 
                                     If ArrTm(iPh, iSh, iSp) <> 0 And _
                                         PhnLay(iPh, iSh, iSp) <> 0 Then
@@ -768,7 +758,7 @@ Public Class frmPlotTD
 
                                 ' Geophones right of the shot give positive distances, so the
                                 ' signed difference equals the absolute one used on the left.
-                                For iPh = Segs + 1 To nPhns(iSp)
+                                For iPh = LastLeftPhn + 1 To nPhns(iSp)
                                     If ArrTm(iPh, iSh, iSp) <> 0 And _
                                         PhnLay(iPh, iSh, iSp) <> 0 Then
                                         If PhnLay(iPh, iSh, iSp) = LayNum Then
@@ -825,7 +815,7 @@ Public Class frmPlotTD
                             '-----Reverse Shot------------------------------------
                         ElseIf SpType = "R" Then
                             ir = ir + 1
-                            For LayNum = 1 To iEndPhnPos
+                            For LayNum = 1 To LastLayNum
                                 Sx = 0 : sy = 0 : s2x = 0 : syy = 0
                                 rxy = 0 : Tsum = 0 : Ns = 0
                                 If LayNum = 1 Then Ns = 1
@@ -1008,7 +998,7 @@ Public Class frmPlotTD
         Dim graph As Graphics = Me.CreateGraphics()
         Dim xpos1, ypos1 As Single
         Dim xPxPos, yPxPos, intLabel As Integer
-        Dim TimeAxisIntVal, StrWidth As Single
+        Dim TimeAxisIntVal As Single
         Dim StrSize As SizeF
         Dim TimeAxisTitle As String
 
@@ -1052,8 +1042,7 @@ Public Class frmPlotTD
 
             'Determine width and height of label for left axis
             StrSize = graph.MeasureString(str, TdAxisFont)
-            StrWidth = StrSize.Width
-            xPxPos = xpos1 - StrWidth - TickLen
+            xPxPos = xpos1 - StrSize.Width - TickLen
             yPxPos = ypos1 - StrSize.Height / 2
             'draw label
             graph.DrawString(str, TdAxisFont, New SolidBrush(Color.Black), xPxPos, yPxPos)
@@ -1114,8 +1103,8 @@ Public Class frmPlotTD
 
         Dim px, py As Single
         Dim ip, Nr As Integer
-        Dim StrSize As New Drawing.Size(3, 3)
-        Dim LrgStrSize As New Drawing.Size(5, 5)
+        Dim SymSize As New Drawing.Size(3, 3)
+        Dim UnselSymSize As New Drawing.Size(5, 5)
         Dim GeoHit As Integer = 1      'Offset of filled geophone symbol (in pixels)
         Dim UnSel As Integer = 2
         Dim Shot, Spread As Integer
@@ -1130,15 +1119,13 @@ Public Class frmPlotTD
         graph.Clear(picTD.BackColor)
         Dim HeightPx As Single
         Dim RectStart, GeoRectStart, OffsetRect, GeoUnselRect As Point
-        Dim i0 As Integer
+        Dim LastLeftPhn As Integer
 
         If Not (RegressionComputed) Then
             Dim RedPen As Pen
-            Dim BlkPen As Pen
             Dim GrnPen As Pen
             Dim GreyPen As Pen
             RedPen = New Pen(Color.Red, 1)
-            BlkPen = New Pen(Color.Black, 1)
             GrnPen = New Pen(Color.Green, 1)
             GreyPen = New Pen(Color.Gray, 1)
 
@@ -1162,7 +1149,7 @@ Public Class frmPlotTD
                                 ' the point, so the point is in the middle. Unassigned geophones
                                 ' also get a 5 by 5 grey outline offset by 2 px.
                                 RectStart = New Point(X - GeoHit, Y - GeoHit)
-                                graph.FillRectangle(Brushes.Red, New Rectangle(RectStart, StrSize))
+                                graph.FillRectangle(Brushes.Red, New Rectangle(RectStart, SymSize))
                                 'Locate geophone positions in target box
                                 Nr = 0
                                 ' Lines follow geophone-number order, so PhnX must ascend with
@@ -1194,11 +1181,11 @@ Public Class frmPlotTD
                                         YPosY = HeightPx - (picTD.ClientSize.Height) * ((ArrTm(ip, Shot, Spread) / MaxTime))
                                         'Plot geophone symbol for selected, filled-in square
                                         GeoRectStart = New Point(XPosY - GeoHit, YPosY - GeoHit)
-                                        graph.FillRectangle(Brushes.Black, New Rectangle(GeoRectStart, StrSize))
+                                        graph.FillRectangle(Brushes.Black, New Rectangle(GeoRectStart, SymSize))
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(ip, Shot, Spread) = 0 Then
                                             GeoUnselRect = New Point(XPosY - UnSel, YPosY - UnSel)
-                                            graph.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, LrgStrSize))
+                                            graph.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, UnselSymSize))
                                         End If
                                     End If
                                 Next ip
@@ -1251,11 +1238,11 @@ Public Class frmPlotTD
                                         GeoXY(Spread, ip, Shot, 2) = CInt(YPosY)
                                         'Plot geophone symbol for selected, filled in square
                                         GeoRectStart = New Point(XPosY - GeoHit, YPosY - GeoHit)
-                                        graph.FillRectangle(Brushes.Black, New Rectangle(GeoRectStart, StrSize))
+                                        graph.FillRectangle(Brushes.Black, New Rectangle(GeoRectStart, SymSize))
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(ip, Shot, Spread) = 0 Then
                                             GeoUnselRect = New Point(XPosY - UnSel, YPosY - UnSel)
-                                            graph.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, LrgStrSize))
+                                            graph.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, UnselSymSize))
                                         End If
                                     End If
                                 Next ip
@@ -1267,7 +1254,7 @@ Public Class frmPlotTD
                                 SpXY(Spread, Shot, 2) = CInt(YPosY)
                                 'Plot shot point
                                 RectStart = New Point(XPosY - GeoHit, YPosY - GeoHit)
-                                graph.FillRectangle(Brushes.Red, New Rectangle(RectStart, StrSize))
+                                graph.FillRectangle(Brushes.Red, New Rectangle(RectStart, SymSize))
 
                                 '-----Reverse Shot------------------------------------
                             Case "R"
@@ -1308,11 +1295,11 @@ Public Class frmPlotTD
                                         GeoXY(Spread, ip, Shot, 2) = CInt(Y)
                                         RectStart = New Point(X - GeoHit, Y - GeoHit)
                                         'Plot geophone symbol for selected, filled in square
-                                        graph.FillRectangle(Brushes.Black, New Rectangle(RectStart, StrSize))
+                                        graph.FillRectangle(Brushes.Black, New Rectangle(RectStart, SymSize))
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(ip, Shot, Spread) = 0 Then
                                             OffsetRect = New Point(X - UnSel, Y - UnSel)
-                                            graph.DrawRectangle(GreyPen, New Rectangle(OffsetRect, LrgStrSize))
+                                            graph.DrawRectangle(GreyPen, New Rectangle(OffsetRect, UnselSymSize))
                                         End If
                                     End If
                                 Next ip
@@ -1321,7 +1308,6 @@ Public Class frmPlotTD
                 Next Shot
             Next Spread
             GreyPen.Dispose()
-            BlkPen.Dispose()
             GrnPen.Dispose()
             RedPen.Dispose()
             graph.Dispose()
@@ -1405,10 +1391,10 @@ Public Class frmPlotTD
                                 Next ip
                                 ' Uses the same straddle test as Regression, so the left and right
                                 ' highest layers match the two fits.
-                                i0 = ip
+                                LastLeftPhn = ip
                                 'Locate maximum layer number
                                 Nl = 0
-                                For ip = 1 To i0
+                                For ip = 1 To LastLeftPhn
                                     If Nl < PhnLay(ip, Shot, Spread) Then
                                         Nl = PhnLay(ip, Shot, Spread)
                                     End If
@@ -1454,7 +1440,7 @@ Public Class frmPlotTD
                                 'Repeat above with the data recorded on the right side of the spread.
                                 'retrieve maximum layer number for the right side of spread
                                 Nl = 0
-                                For ip = i0 + 1 To nPhns(Spread)
+                                For ip = LastLeftPhn + 1 To nPhns(Spread)
                                     If Nl < PhnLay(ip, Shot, Spread) Then
                                         Nl = PhnLay(ip, Shot, Spread)
                                     End If
@@ -1568,11 +1554,11 @@ Public Class frmPlotTD
         ' are physical sizes.
         e.Graphics.PageUnit = GraphicsUnit.Inch
         e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
-        Dim TickFont As New Font("Arial", 12, FontStyle.Bold)
+        Dim AxisTitleFont As New Font("Arial", 12, FontStyle.Bold)
         Dim LabelFont As New Font("Arial", 10, FontStyle.Bold)
         Dim TickLen As Single = 0.05
         Dim TopMarg, LeftMarg, BottomMarg, RightMarg As Single
-        Dim PgWidth, PgHeight, Xorig, Yorig As Single
+        Dim PgWidth, Xorig, Yorig As Single
         Dim i As Integer
         Dim str As String
         Dim cury, curx As Single
@@ -1584,7 +1570,7 @@ Public Class frmPlotTD
         Dim tickVal As Single
         Dim StrRef As Single
         Dim DistAxisTitle As String
-        Dim iSp, iSh, iPh, Segs, Nr, LineNum As Integer
+        Dim iSp, iSh, iPh, LastLeftPhn, Nr, LineNum As Integer
         Dim SpType As String
         Dim px, py, XPosY, YPosY As Single
 
@@ -1596,7 +1582,6 @@ Public Class frmPlotTD
             LeftMarg = 1 : RightMarg = 1
             TopMarg = 1 : BottomMarg = 1
             PgWidth = CType(PrintDoc.DefaultPageSettings.PaperSize.Width / 100 - LeftMarg - RightMarg, Single)
-            PgHeight = CType(PrintDoc.DefaultPageSettings.PaperSize.Height / 100 - TopMarg - BottomMarg, Single)
             xAxisIN = 5 : yAxisIN = 3.5
             WriteReport = True
         ElseIf PrintDoc.DefaultPageSettings.Landscape = True Then
@@ -1606,7 +1591,6 @@ Public Class frmPlotTD
             BottomMarg = CType(PrintDoc.DefaultPageSettings.Margins.Bottom / 100, Single)
             ' PaperSize describes the sheet upright, so width and height swap in landscape.
             PgWidth = CType(PrintDoc.DefaultPageSettings.PaperSize.Height / 100 - LeftMarg - RightMarg, Single)
-            PgHeight = CType(PrintDoc.DefaultPageSettings.PaperSize.Width / 100 - TopMarg - BottomMarg, Single)
             WriteReport = False
         End If
         Msg = "Time-Distance Curve"
@@ -1652,8 +1636,8 @@ Public Class frmPlotTD
         Else
             DistAxisTitle = "Distance (m)"
         End If
-        GraphSize = e.Graphics.MeasureString(DistAxisTitle, TickFont)
-        e.Graphics.DrawString(DistAxisTitle, TickFont, New SolidBrush(Color.Black), _
+        GraphSize = e.Graphics.MeasureString(DistAxisTitle, AxisTitleFont)
+        e.Graphics.DrawString(DistAxisTitle, AxisTitleFont, New SolidBrush(Color.Black), _
                 prvX + (xAxisIN - GraphSize.Width) / 2, prvY + 1.25F * GraphSize.Height)
 
         'Draw Time Axis, left and right
@@ -1699,14 +1683,14 @@ Public Class frmPlotTD
         Msg = "Time (ms)"
         ' Width of the last time label, used to keep the rotated titles clear of the labels.
         StrRef = GraphSize.Width
-        GraphSize = e.Graphics.MeasureString(Msg, TickFont)
+        GraphSize = e.Graphics.MeasureString(Msg, AxisTitleFont)
         curx = prvX - TickLen - StrRef - GraphSize.Height * 1.5
         ' Rotated 270°, the text reads bottom to top, so it starts half its width below the middle
         ' of the box.
         cury = prvY - (yAxisIN - GraphSize.Width) / 2
         e.Graphics.TranslateTransform(curx, cury)
         e.Graphics.RotateTransform(270)
-        e.Graphics.DrawString("Time (ms)", TickFont, New SolidBrush(Color.Black), 0, 0)
+        e.Graphics.DrawString("Time (ms)", AxisTitleFont, New SolidBrush(Color.Black), 0, 0)
 
         'Write right time axis title
         curx = prvX + xAxisIN + TickLen + StrRef + GraphSize.Height * 1.5
@@ -1715,20 +1699,20 @@ Public Class frmPlotTD
         e.Graphics.ResetTransform()
         e.Graphics.TranslateTransform(curx, cury)
         e.Graphics.RotateTransform(90)
-        e.Graphics.DrawString("Time (ms)", TickFont, New SolidBrush(Color.Black), 0, 0)
+        e.Graphics.DrawString("Time (ms)", AxisTitleFont, New SolidBrush(Color.Black), 0, 0)
         e.Graphics.ResetTransform()
 
-        Dim SymPeephlW, SymPeephlH, SymShotW, SymShotH As Single
-        Dim SymPhnLW, SymPhnLH As Single
-        ' SymPhnLW (0.0125) is half of the 0.025 inch filled square, and SymPhnLH (0.025) is half
+        Dim SymFillW, SymFillH, SymOutlineW, SymOutlineH As Single
+        Dim SymFillOff, SymOutlineOff As Single
+        ' SymFillOff (0.0125) is half of the 0.025 inch filled square, and SymOutlineOff (0.025) is half
         ' of the 0.05 inch outline, so both symbols are centred on the point.
-        SymPeephlW = 0.025 : SymPeephlH = 0.025
-        SymShotW = 0.05 : SymShotH = 0.05
-        SymPhnLW = 0.0125 : SymPhnLH = 0.025
-        Dim BlkPen As Pen
+        SymFillW = 0.025 : SymFillH = 0.025
+        SymOutlineW = 0.05 : SymOutlineH = 0.05
+        SymFillOff = 0.0125 : SymOutlineOff = 0.025
+        Dim GreyPen As Pen
         Dim GrnPen As Pen
-        ' BlkPen is grey; it outlines unassigned geophones.
-        BlkPen = New Pen(Color.Gray, 0.01)
+        ' GreyPen is grey; it outlines unassigned geophones.
+        GreyPen = New Pen(Color.Gray, 0.01)
         GrnPen = New Pen(Color.Green, 0.01)
 
         If Not (RegressionComputed) Then
@@ -1745,9 +1729,9 @@ Public Class frmPlotTD
                                 'Plot symbol for traveltime curve starting point
                                 curx = prvX + xAxisIN * (SpX(iSh, iSp) - MinDist) / OffsetRange
                                 cury = prvY
-                                XPosY = curx - SymPhnLW
-                                YPosY = cury - SymPhnLW
-                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                XPosY = curx - SymFillOff
+                                YPosY = cury - SymFillOff
+                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
                                 Nr = 0
                                 For iPh = 1 To nPhns(iSp)
                                     If ArrTm(iPh, iSh, iSp) <> 0 Then
@@ -1772,14 +1756,14 @@ Public Class frmPlotTD
                                     If ArrTm(iPh, iSh, iSp) <> 0 Then
                                         px = prvX + xAxisIN * ((PhnX(iPh, iSp) - MinDist) / OffsetRange)
                                         py = prvY - yAxisIN * ((ArrTm(iPh, iSh, iSp) / MaxTime))
-                                        XPosY = px - SymPhnLW
-                                        YPosY = py - SymPhnLW
-                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                        XPosY = px - SymFillOff
+                                        YPosY = py - SymFillOff
+                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(iPh, iSh, iSp) = 0 Then
-                                            XPosY = px - SymPhnLH
-                                            YPosY = py - SymPhnLH
-                                            e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                            XPosY = px - SymOutlineOff
+                                            YPosY = py - SymOutlineOff
+                                            e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                         End If
                                     End If
                                 Next iPh
@@ -1823,23 +1807,23 @@ Public Class frmPlotTD
                                     If ArrTm(iPh, iSh, iSp) <> 0 Then
                                         px = prvX + xAxisIN * ((PhnX(iPh, iSp) - MinDist) / OffsetRange)
                                         py = prvY - yAxisIN * ((ArrTm(iPh, iSh, iSp) / MaxTime))
-                                        XPosY = px - SymPhnLW
-                                        YPosY = py - SymPhnLW
-                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                        XPosY = px - SymFillOff
+                                        YPosY = py - SymFillOff
+                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(iPh, iSh, iSp) = 0 Then
-                                            XPosY = px - SymPhnLH
-                                            YPosY = py - SymPhnLH
-                                            e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                            XPosY = px - SymOutlineOff
+                                            YPosY = py - SymOutlineOff
+                                            e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                         End If
                                     End If
                                 Next iPh
                                 'Plot symbol for shot point
                                 px = prvX + xAxisIN * ((SpX(iSh, iSp) - MinDist) / OffsetRange)
                                 py = prvY
-                                XPosY = px - SymPhnLW
-                                YPosY = py - SymPhnLW
-                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                XPosY = px - SymFillOff
+                                YPosY = py - SymFillOff
+                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
                                 '-----Reverse Shot------------------------------------
                             Case "R"
                                 'Plot traveltime points
@@ -1865,21 +1849,21 @@ Public Class frmPlotTD
                                 py = prvY
                                 'Plot line from last geophone to shot point
                                 e.Graphics.DrawLine(RedPen, curx, cury, px, py)
-                                XPosY = px - SymPhnLW
-                                YPosY = py - SymPhnLW
-                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                XPosY = px - SymFillOff
+                                YPosY = py - SymFillOff
+                                e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
                                 For iPh = 1 To nPhns(iSp)
                                     If ArrTm(iPh, iSh, iSp) <> 0 Then
                                         px = prvX + xAxisIN * (PhnX(iPh, iSp) - MinDist) / OffsetRange
                                         py = prvY - yAxisIN * ArrTm(iPh, iSh, iSp) / MaxTime
-                                        XPosY = px - SymPhnLW
-                                        YPosY = py - SymPhnLW
-                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                        XPosY = px - SymFillOff
+                                        YPosY = py - SymFillOff
+                                        e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                         'Plot geophone symbol for not-selected, open rectangle
                                         If PhnLay(iPh, iSh, iSp) = 0 Then
-                                            XPosY = px - SymPhnLH
-                                            YPosY = py - SymPhnLH
-                                            e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                            XPosY = px - SymOutlineOff
+                                            YPosY = py - SymOutlineOff
+                                            e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                         End If
                                     End If
                                 Next iPh
@@ -1951,10 +1935,10 @@ Public Class frmPlotTD
                                         Exit For
                                     End If
                                 Next iPh
-                                Segs = iPh
+                                LastLeftPhn = iPh
                                 'Locate maximum layer number
                                 Nl = 0
-                                For iPh = 1 To Segs
+                                For iPh = 1 To LastLeftPhn
                                     If Nl < PhnLay(iPh, iSh, iSp) Then _
                                                Nl = PhnLay(iPh, iSh, iSp)
                                 Next iPh
@@ -1995,7 +1979,7 @@ Public Class frmPlotTD
 
                                 'Repeat above with the data recorded on the right side of the spread.
                                 Nl = 0
-                                For iPh = Segs + 1 To nPhns(iSp)
+                                For iPh = LastLeftPhn + 1 To nPhns(iSp)
                                     If Nl < PhnLay(iPh, iSh, iSp) Then _
                                                Nl = PhnLay(iPh, iSh, iSp)
                                 Next iPh
@@ -2089,23 +2073,23 @@ Public Class frmPlotTD
                         If SpType = "F" Then
                             curx = prvX + xAxisIN * (SpX(iSh, iSp) - MinDist) / OffsetRange
                             cury = prvY
-                            XPosY = curx - SymPhnLW
-                            YPosY = cury - SymPhnLW
-                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                            XPosY = curx - SymFillOff
+                            YPosY = cury - SymFillOff
+                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
 
                             Nr = 0
                             For iPh = 1 To nPhns(iSp)
                                 If ArrTm(iPh, iSh, iSp) <> 0 Then
                                     px = prvX + xAxisIN * (PhnX(iPh, iSp) - MinDist) / OffsetRange
                                     py = prvY - yAxisIN * ArrTm(iPh, iSh, iSp) / MaxTime
-                                    XPosY = px - SymPhnLW
-                                    YPosY = py - SymPhnLW
-                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                    XPosY = px - SymFillOff
+                                    YPosY = py - SymFillOff
+                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                     'Plot geophone symbol for not-selected, open rectangle
                                     If PhnLay(iPh, iSh, iSp) = 0 Then
-                                        XPosY = px - SymPhnLH
-                                        YPosY = py - SymPhnLH
-                                        e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                        XPosY = px - SymOutlineOff
+                                        YPosY = py - SymOutlineOff
+                                        e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                     End If
                                 End If
                             Next iPh
@@ -2115,45 +2099,45 @@ Public Class frmPlotTD
                                 If ArrTm(iPh, iSh, iSp) <> 0 Then
                                     px = prvX + xAxisIN * (PhnX(iPh, iSp) - MinDist) / OffsetRange
                                     py = prvY - yAxisIN * ArrTm(iPh, iSh, iSp) / MaxTime
-                                    XPosY = px - SymPhnLW
-                                    YPosY = py - SymPhnLW
-                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                    XPosY = px - SymFillOff
+                                    YPosY = py - SymFillOff
+                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                     'Plot geophone symbol for not-selected, open rectangle
                                     If PhnLay(iPh, iSh, iSp) = 0 Then
-                                        XPosY = px - SymPhnLH
-                                        YPosY = py - SymPhnLH
-                                        e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                        XPosY = px - SymOutlineOff
+                                        YPosY = py - SymOutlineOff
+                                        e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                     End If
                                 End If
                             Next iPh
                             'Plot symbol for shot point
                             px = prvX + xAxisIN * (SpX(iSh, iSp) - MinDist) / OffsetRange
                             py = prvY
-                            XPosY = px - SymPhnLW
-                            YPosY = py - SymPhnLW
-                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                            XPosY = px - SymFillOff
+                            YPosY = py - SymFillOff
+                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
                             '-----Reverse Shot------------------------------------
                         ElseIf SpType = "R" Then
                             'Plot symbol for shot point
                             'Locate shot point location in target box
                             px = prvX + xAxisIN * (SpX(iSh, iSp) - MinDist) / OffsetRange
                             py = prvY
-                            XPosY = px - SymPhnLW
-                            YPosY = py - SymPhnLW
-                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                            XPosY = px - SymFillOff
+                            YPosY = py - SymFillOff
+                            e.Graphics.FillRectangle(Brushes.Red, XPosY, YPosY, SymFillW, SymFillH)
                             'Plot geophone symbol for traveltime curve
                             For iPh = 1 To nPhns(iSp)
                                 If ArrTm(iPh, iSh, iSp) <> 0 Then
                                     px = prvX + xAxisIN * (PhnX(iPh, iSp) - MinDist) / OffsetRange
                                     py = prvY - yAxisIN * ArrTm(iPh, iSh, iSp) / MaxTime
-                                    XPosY = px - SymPhnLW
-                                    YPosY = py - SymPhnLW
-                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymPeephlW, SymPeephlH)
+                                    XPosY = px - SymFillOff
+                                    YPosY = py - SymFillOff
+                                    e.Graphics.FillRectangle(Brushes.Black, XPosY, YPosY, SymFillW, SymFillH)
                                     'Plot geophone symbol for not-selected, open rectangle
                                     If PhnLay(iPh, iSh, iSp) = 0 Then
-                                        XPosY = px - SymPhnLH
-                                        YPosY = py - SymPhnLH
-                                        e.Graphics.DrawRectangle(BlkPen, XPosY, YPosY, SymShotW, SymShotH)
+                                        XPosY = px - SymOutlineOff
+                                        YPosY = py - SymOutlineOff
+                                        e.Graphics.DrawRectangle(GreyPen, XPosY, YPosY, SymOutlineW, SymOutlineH)
                                     End If
                                 End If
                             Next iPh
@@ -2166,8 +2150,8 @@ Public Class frmPlotTD
         End If
 
         If Not (WriteReport) Then
-            Ps.Dispose() : BlkPen.Dispose() : GrnPen.Dispose()
-            FontTitle.Dispose() : TickFont.Dispose() : LabelFont.Dispose()
+            Ps.Dispose() : GreyPen.Dispose() : GrnPen.Dispose()
+            FontTitle.Dispose() : AxisTitleFont.Dispose() : LabelFont.Dispose()
             Exit Sub
         End If
 
@@ -2373,13 +2357,12 @@ Public Class frmPlotTD
             Dim HeightPx As Single
             Dim py, px As Single
             Dim GreyPen As Pen = New Pen(Color.Gray, 1)
-            Dim SymPeephl As New Size(3, 3)
-            Dim SymPhnL As New Size(10, 10)
-            Dim SymPhnLH As Integer
-            Dim Loc As Point
-            Dim GeoUnselRect, OffsetRect, curloc, locPhn, locSh As Point
+            Dim SymFill As New Size(3, 3)
+            Dim SymOutline As New Size(10, 10)
+            Dim SymOutlineOff As Integer
+            Dim GeoUnselRect, OffsetRect, locSh As Point
             GeoHit = 1
-            SymPhnLH = 5
+            SymOutlineOff = 5
 
             With picTD.ClientRectangle
                 'compute coordinates for point x,y in pixels
@@ -2397,8 +2380,7 @@ Public Class frmPlotTD
                                     py = HeightPx
                                     SpXY(iSp, iSh, 1) = CInt(px)
                                     SpXY(iSp, iSh, 2) = CInt(py)
-                                    Loc = New Point(px - GeoHit, py - GeoHit)
-                                    Plt.FillRectangle(Brushes.Red, New Rectangle(Loc, SymPeephl))
+                                    Plt.FillRectangle(Brushes.Red, New Rectangle(New Point(px - GeoHit, py - GeoHit), SymFill))
                                     'Locate geophone positions in target box
                                     For iPh = 1 To nPhns(iSp)
                                         If ArrTm(iPh, iSh, iSp) <> 0 Then
@@ -2406,12 +2388,11 @@ Public Class frmPlotTD
                                             py = HeightPx - picTD.ClientRectangle.Height * ArrTm(iPh, iSh, iSp) / MaxTime
                                             GeoXY(iSp, iPh, iSh, 1) = CInt(px)
                                             GeoXY(iSp, iPh, iSh, 2) = CInt(py)
-                                            locPhn = New Point(px - GeoHit, py - GeoHit)
-                                            Plt.FillRectangle(Brushes.Black, New Rectangle(locPhn, SymPeephl))
+                                            Plt.FillRectangle(Brushes.Black, New Rectangle(New Point(px - GeoHit, py - GeoHit), SymFill))
                                             'Plot geophone symbol for not-selected, open rectangle
                                             If PhnLay(iPh, iSh, iSp) = 0 Then
-                                                GeoUnselRect = New Point(px - SymPhnLH, py - SymPhnLH)
-                                                Plt.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, SymPhnL))
+                                                GeoUnselRect = New Point(px - SymOutlineOff, py - SymOutlineOff)
+                                                Plt.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, SymOutline))
                                             End If
                                         End If
                                     Next iPh
@@ -2428,12 +2409,12 @@ Public Class frmPlotTD
                                             GeoXY(iSp, iPh, iSh, 2) = CInt(py) 'Y coordinate pixel location
                                             'plot points for which data exists
                                             locSh = New Point(px - GeoHit, py - GeoHit)
-                                            Plt.FillRectangle(Brushes.Black, New Rectangle(locSh, SymPeephl))
+                                            Plt.FillRectangle(Brushes.Black, New Rectangle(locSh, SymFill))
 
                                             'Plot geophone symbol for not-selected, open rectangle
                                             If PhnLay(iPh, iSh, iSp) = 0 Then
-                                                GeoUnselRect = New Point(px - SymPhnLH, py - SymPhnLH)
-                                                Plt.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, SymPhnL))
+                                                GeoUnselRect = New Point(px - SymOutlineOff, py - SymOutlineOff)
+                                                Plt.DrawRectangle(GreyPen, New Rectangle(GeoUnselRect, SymOutline))
                                             End If
                                         End If
                                     Next iPh
@@ -2443,7 +2424,7 @@ Public Class frmPlotTD
                                     SpXY(iSp, iSh, 1) = CInt(px)
                                     SpXY(iSp, iSh, 2) = CInt(py)
                                     locSh = New Point(px - GeoHit, py - GeoHit)
-                                    Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymPeephl))
+                                    Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymFill))
 
                                     '-----Reverse Shot------------------------------------
                                 Case "R"
@@ -2453,7 +2434,7 @@ Public Class frmPlotTD
                                     SpXY(iSp, iSh, 2) = CInt(py)
                                     locSh = New Point(px - GeoHit, py - GeoHit)
                                     'Plot shot point symbol
-                                    Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymPeephl))
+                                    Plt.FillRectangle(Brushes.Red, New Rectangle(locSh, SymFill))
 
                                     For iPh = 1 To nPhns(iSp)
                                         If ArrTm(iPh, iSh, iSp) <> 0 Then
@@ -2462,12 +2443,11 @@ Public Class frmPlotTD
                                             GeoXY(iSp, iPh, iSh, 1) = CInt(px)
                                             GeoXY(iSp, iPh, iSh, 2) = CInt(py)
                                             'Plot geophone symbol for selected, filled-in square
-                                            curloc = New Point(px - GeoHit, py - GeoHit)
-                                            Plt.FillRectangle(Brushes.Black, New Rectangle(curloc, SymPeephl))
+                                            Plt.FillRectangle(Brushes.Black, New Rectangle(New Point(px - GeoHit, py - GeoHit), SymFill))
                                             'Plot geophone symbol for not-selected, open rectangle
                                             If PhnLay(iPh, iSh, iSp) = 0 Then
-                                                OffsetRect = New Point(px - SymPhnLH, py - SymPhnLH)
-                                                Plt.DrawRectangle(GreyPen, New Rectangle(OffsetRect, SymPhnL))
+                                                OffsetRect = New Point(px - SymOutlineOff, py - SymOutlineOff)
+                                                Plt.DrawRectangle(GreyPen, New Rectangle(OffsetRect, SymOutline))
                                             End If
                                         End If
                                     Next iPh
@@ -2499,9 +2479,7 @@ Public Class frmPlotTD
         ' Put bmp into Picture
         picTD.Image = result
         If replaced IsNot Nothing Then replaced.Dispose()
-        Dim graph As Graphics = System.Drawing.Graphics.FromImage(result)
-        ' return graphics object
-        Return graph
+        Return System.Drawing.Graphics.FromImage(result)
 
     End Function
 
