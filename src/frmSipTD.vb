@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Drawing.Printing ' Required for all PageSize and PageMargin stuff
 
 Partial Public Class frmSipTD
 
@@ -82,7 +81,7 @@ Partial Public Class frmSipTD
 #Region " Print Button Click "
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
 
-        Dim MyValue As Short                                                        ' Holds the amount of copies printed
+        Dim nCopies As Short                                                        ' Holds the amount of copies printed
         Dim PDResult As DialogResult                                                ' Holds the results of the PrintDialog
 
         PlotType = "TD"                                                             ' Tell the axis selection dialog to show time/distance axis controls
@@ -132,9 +131,9 @@ Partial Public Class frmSipTD
                 .PrinterSettings = New Printing.PrinterSettings                     'sets the defaults to the prints root defaults
                 PDResult = .ShowDialog                                              'for persistance of settings, you will have to ID this
                 If PDResult = DialogResult.OK Then
-                    MyValue = .PrinterSettings.Copies                               'Holds the number of copies selected.
+                    nCopies = .PrinterSettings.Copies                               'Holds the number of copies selected.
                     PrintDoc.PrinterSettings.PrinterName = .PrinterSettings.PrinterName
-                    PrintDoc.PrinterSettings.Copies = MyValue
+                    PrintDoc.PrinterSettings.Copies = nCopies
                     ' Print raises PrintDoc_PrintPage, which draws the whole plot through
                     ' TD_PrntPlot.
                     PrintDoc.Print()
@@ -184,7 +183,7 @@ Partial Public Class frmSipTD
         Dim nMark As Short = 6                                                          ' the length of the tic marks in pixels
 
         Dim i As Short
-        Dim x1, x2, y1, y2 As Single
+        Dim x1, x2, y1 As Single
         Dim tic As Single
         Dim xLabel As String
         Dim Axis As New Pen(Color.Black, 1)
@@ -415,7 +414,7 @@ Partial Public Class frmSipTD
 
         ' The positions are held in feet, and 3.280839895 is feet per metre. For example, 328.084
         ' ft becomes 100.0 m.
-        If Units = "M" Then MaxOff = MaxOffset / 3.280839895                ' Convert to Metric units if necessary.
+        If Units = "M" Then MaxOff = MaxOffset / CONVERT                ' Convert to Metric units if necessary.
 
         GetMaxOffset = MaxOff                                               ' Return the maximum value.
 
@@ -482,7 +481,7 @@ Partial Public Class frmSipTD
         Next n
         MinOff = MinOffset
 
-        If Units = "M" Then MinOff = MinOffset / 3.280839895                ' Convert to Metric units if necessary.
+        If Units = "M" Then MinOff = MinOffset / CONVERT                ' Convert to Metric units if necessary.
 
         GetMinOffset = MinOff
 
@@ -505,13 +504,10 @@ Partial Public Class frmSipTD
         Dim r, s, n, m As Integer
         Dim OffsetScale As Single
         Dim FirstArrival As New Pen(Color.Red, 1)
-        Dim SubtendingArrival As New Pen(Color.Black, 1)
         Dim BrokenArrival As New Pen(Color.Green, 1)
         Dim SuccessiveArrival As New Pen(Color.Gray, 1)
         Dim ShotSize As New Size(6, 6)
-        Dim PhnSize As New Size(10, 10)
         Dim delx As Short = 3
-        Dim dely As Short = 5
         Dim Graph As Graphics                                                   ' Will be used to create the screen plot.
 
         Graph = GetGraphicsObject()                                             ' Set up a screen plot.
@@ -530,10 +526,10 @@ Partial Public Class frmSipTD
             If Units = "M" Then
                 For s = 1 To nnSprds
                     For r = 1 To nnShts(s)
-                        xsp(r, s) = xsp(r, s) / 3.280839895
+                        xsp(r, s) = xsp(r, s) / CONVERT
                     Next r
                     For r = 1 To nnPhns(s)
-                        xg(r, s) = xg(r, s) / 3.280839895
+                        xg(r, s) = xg(r, s) / CONVERT
                     Next r
                 Next s
             End If
@@ -800,7 +796,6 @@ Partial Public Class frmSipTD
         ' Clean up.
 
         Graph.Dispose()                                                                 ' Release memory.
-        SubtendingArrival.Dispose()
         BrokenArrival.Dispose()
         FirstArrival.Dispose()
         SuccessiveArrival.Dispose()
@@ -810,10 +805,10 @@ Partial Public Class frmSipTD
         If Units = "M" Then
             For s = 1 To nnSprds
                 For r = 1 To nnShts(s)
-                    xsp(r, s) = xsp(r, s) * 3.280839895
+                    xsp(r, s) = xsp(r, s) * CONVERT
                 Next r
                 For r = 1 To nnPhns(s)
-                    xg(r, s) = xg(r, s) * 3.280839895
+                    xg(r, s) = xg(r, s) * CONVERT
                 Next r
             Next s
         End If
@@ -838,14 +833,13 @@ Partial Public Class frmSipTD
         Dim PyHt As Single                                                  ' Printable height of the page
         Dim s, r, n, m As Integer
         Dim LblSize As SizeF                                                ' Used for centering the small lables under each tic.
-        Dim x1, x2, MarLbl As Single
+        Dim BoxWidth, x2, MarLbl As Single
         Dim PxMarT As Single
         Dim PxMarR As Single
         Dim PxMarL As Single
         Dim PxMarB As Single
         Dim xBox, yBox As Single                                            ' Size of a plotted point
         Dim BoxOff As Single                                                ' Offset from a point to the corner of its box
-        Dim TxtMarg, LblMarg, PointSize As Single
         Dim xBl, yBl As Single                                              ' Corner of a plotted point
         Dim yPt As Single
         Dim LblFont As Font
@@ -854,7 +848,7 @@ Partial Public Class frmSipTD
         Dim AxisFont As New Font("Arial", 12, FontStyle.Bold)               ' Font for labeling axes.
         Dim TickFont As New Font("Arial", 10, FontStyle.Bold)               ' Font of ticks on axes.
         Dim tmsg As String                                                  ' Text of a statistic
-        Dim LblH As Single                                                  ' Width of the last small label
+        Dim LblW As Single                                                  ' Width of the last small label
         Dim xb1, yb1 As Single                                              ' Position of the current string
         Dim xb2, yb2 As Single                                              ' Current point of a line
         Dim xs1, ys1 As Single                                              ' Lower left corner of the graph
@@ -977,18 +971,18 @@ Partial Public Class frmSipTD
             e.Graphics.DrawString(xmsg, TickFont, New SolidBrush(Color.Black), xb1, yb1)
         Next r
 
-        LblH = LblSize.Width
+        LblW = LblSize.Width
         LblSize = e.Graphics.MeasureString("Time (ms)", AxisFont)
-        ' The left title clears LblH, the width of the last tick label (the one for the largest
+        ' The left title clears LblW, the width of the last tick label (the one for the largest
         ' time), plus 1.5 title heights. After the 270-degree rotation the text runs upward from
         ' (xb1, yb1), so yb1 is placed half the text width below the centre of the frame.
-        xb1 = xs1 - ytic - LblH - (LblSize.Height * 1.5F)
+        xb1 = xs1 - ytic - LblW - (LblSize.Height * 1.5F)
         yb1 = ys1 - (yAxisIN - LblSize.Width) / 2
         e.Graphics.TranslateTransform(xb1, yb1)
         e.Graphics.RotateTransform(270)
         e.Graphics.DrawString("Time (ms)", AxisFont, New SolidBrush(Color.Black), 0, 0)         ' Left axis label
 
-        xb1 = xs1 + xAxisIN + ytic + LblH + (LblSize.Height * 1.5F)
+        xb1 = xs1 + xAxisIN + ytic + LblW + (LblSize.Height * 1.5F)
         ' With a 90-degree rotation the text runs downward, so it starts half its width above the
         ' centre: ys1 - (yAxisIN + w) / 2.
         yb1 = ys1 - (yAxisIN + LblSize.Width) / 2
@@ -1007,10 +1001,10 @@ Partial Public Class frmSipTD
             ' landscape early exit and the end of the report, multiply the positions back to feet.
             For n = 1 To nnSprds
                 For r = 1 To nnShts(n)
-                    xsp(r, n) = xsp(r, n) / 3.280839895
+                    xsp(r, n) = xsp(r, n) / CONVERT
                 Next r
                 For m = 1 To nnPhns(n)
-                    xg(m, n) = xg(m, n) / 3.280839895
+                    xg(m, n) = xg(m, n) / CONVERT
                 Next m
             Next n
         End If
@@ -1019,10 +1013,7 @@ Partial Public Class frmSipTD
         ' they are centred on the point.
         xBox = 0.05
         yBox = 0.05
-        TxtMarg = 0.075
-        LblMarg = 0.075
         BoxOff = 0.025
-        PointSize = 0.035
         Dim FirstArrival As New Pen(Color.Red, 0.01)
         Dim SuccessiveArrival As New Pen(Color.Gray, 0.01)
         Dim BrokenArrival As New Pen(Color.Green, 0.01)
@@ -1266,10 +1257,10 @@ Partial Public Class frmSipTD
             If Units = "M" Then
                 For n = 1 To nnSprds
                     For r = 1 To nnShts(n)
-                        xsp(r, n) = xsp(r, n) * 3.280839895
+                        xsp(r, n) = xsp(r, n) * CONVERT
                     Next r
                     For m = 1 To nnPhns(n)
-                        xg(m, n) = xg(m, n) * 3.280839895
+                        xg(m, n) = xg(m, n) * CONVERT
                     Next m
                 Next n
             End If
@@ -1280,7 +1271,7 @@ Partial Public Class frmSipTD
 
         ' Write statistics.
 
-        x1 = 5.5                                                            ' Width of the statistics box.
+        BoxWidth = 5.5                                                            ' Width of the statistics box.
         ' LineHeight is 1.2 times the height of "O" in the 10 pt font. It is measured on the
         ' printer graphics, so the line spacing follows the printer's font metrics.
         LblFont = New Font("Arial", 10, FontStyle.Regular)                  ' Used for calulating LineHeight
@@ -1293,9 +1284,9 @@ Partial Public Class frmSipTD
         Else
             ys1 = ys1 + 1.0
         End If
-        ' The box is x1 = 5.5 in wide and centred across the printable width. Text is indented
+        ' The box is BoxWidth = 5.5 in wide and centred across the printable width. Text is indented
         ' 0.15 in, and the first line sits one LineHeight below the top of the box.
-        xs1 = PxMarL + (PxWid - x1) / 2
+        xs1 = PxMarL + (PxWid - BoxWidth) / 2
         xb1 = xs1 + 0.15F
         yb1 = ys1 + LineHeight
 
@@ -1363,7 +1354,7 @@ Partial Public Class frmSipTD
         LblSize = e.Graphics.MeasureString(ZMsg, LblFont)
         ' The header is centred in the box. The rows are placed from its left edge at 0.25, 1.0
         ' and 1.75 in, so they sit under the headings Spread, Shots and Geophones.
-        x2 = xs1 + (x1 - LblSize.Width) / 2
+        x2 = xs1 + (BoxWidth - LblSize.Width) / 2
         e.Graphics.DrawString(ZMsg, New Font("Arial", 10, FontStyle.Underline), New SolidBrush(Color.Black), x2, yb1)
 
         For n = 1 To nSprds                                                 ' Write statistics of size of spreads.
@@ -1380,7 +1371,7 @@ Partial Public Class frmSipTD
         yb1 = yb1 + LineHeight
         ' The frame is drawn last because its height is known only after the last row. It closes
         ' one LineHeight below that row.
-        e.Graphics.DrawRectangle(Axis, xs1, ys1, x1, yb1 - ys1)
+        e.Graphics.DrawRectangle(Axis, xs1, ys1, BoxWidth, yb1 - ys1)
         Axis.Dispose()
         BrokenArrival.Dispose()
         FirstArrival.Dispose()
@@ -1391,10 +1382,10 @@ Partial Public Class frmSipTD
         If Units = "M" Then
             For n = 1 To nnSprds
                 For r = 1 To nnShts(n)
-                    xsp(r, n) = xsp(r, n) * 3.280839895
+                    xsp(r, n) = xsp(r, n) * CONVERT
                 Next r
                 For m = 1 To nnPhns(n)
-                    xg(m, n) = xg(m, n) * 3.280839895
+                    xg(m, n) = xg(m, n) * CONVERT
                 Next m
             Next n
         End If
@@ -1414,13 +1405,12 @@ Partial Public Class frmSipTD
         ' This subroutine handles all the naming and sizing duties for outputing graphics to our new watch TD plot
         ' *********************************************************************************************************************************
 
-        Dim iObj As New Bitmap(picTD.Width, picTD.Height)
+        Dim bmp As New Bitmap(picTD.Width, picTD.Height)
         Dim replaced As Image = picTD.Image
-        picTD.Image = iObj
+        picTD.Image = bmp
         If replaced IsNot Nothing Then replaced.Dispose()
-        Dim g As Graphics = Graphics.FromImage(iObj)
+        Return Graphics.FromImage(bmp)
 
-        Return g
     End Function
 #End Region
 
