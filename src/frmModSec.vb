@@ -68,11 +68,11 @@ Public Class frmModSec
         End If
         Try
             PageSetupDialog.PageSettings = PrintDoc.DefaultPageSettings
-            Dim rptr As DialogResult, ans As DialogResult
-            rptr = PageSetupDialog.ShowDialog
-            If rptr = Windows.Forms.DialogResult.OK Then 'Set print job properties to new page setup
+            Dim PageResult As DialogResult, ans As DialogResult
+            PageResult = PageSetupDialog.ShowDialog
+            If PageResult = Windows.Forms.DialogResult.OK Then 'Set print job properties to new page setup
                 PrintDoc.DefaultPageSettings = PageSetupDialog.PageSettings
-            ElseIf rptr = Windows.Forms.DialogResult.Cancel Then
+            ElseIf PageResult = Windows.Forms.DialogResult.Cancel Then
                 Exit Sub
             End If
             ' Five inches is the axis width the portrait layout uses.
@@ -83,14 +83,14 @@ Public Class frmModSec
             PrintDialog.AllowPrintToFile = False 'Display the printing dialog box
             PrintDialog.AllowSelection = False
             PrintDialog.AllowSomePages = False
-            Dim ans2 As DialogResult
+            Dim PrintResult As DialogResult
             PrintDialog.PrinterSettings = New System.Drawing.Printing.PrinterSettings
-            ans2 = PrintDialog.ShowDialog
-            If ans2 = DialogResult.OK Then
+            PrintResult = PrintDialog.ShowDialog
+            If PrintResult = DialogResult.OK Then
                 PrintDoc.PrinterSettings.PrinterName = PrintDialog.PrinterSettings.PrinterName
                 PrintDoc.PrinterSettings.Copies = PrintDialog.PrinterSettings.Copies
                 PrintDoc.Print()
-            ElseIf ans2 = DialogResult.Cancel Then
+            ElseIf PrintResult = DialogResult.Cancel Then
                 Exit Sub
             End If
         Catch ex As Exception
@@ -104,7 +104,7 @@ Public Class frmModSec
         Dim aPen As New Pen(Color.Black, 1)
         Dim i As Integer, lbl As String
         Dim xPixel As Single, yPixel As Single, xOffset As Single, yOffset As Single, yIncr As Single
-        Dim elevVal As Single, elevIncr As Single, elevR As Single
+        Dim ndivY As Single, elevIncr As Single, elevR As Single
         Dim TicLen As Short
         Dim lblSz As Drawing.SizeF
         Dim AxLblX As Integer, AxLblY As Integer, AxisField As String
@@ -139,12 +139,12 @@ Public Class frmModSec
         Do While PltMinElev >= MinElev
             PltMinElev = PltMinElev - 10
         Loop
-        elevVal = 10
+        ndivY = 10
         PltElevRange = PltMaxElev - PltMinElev
-        elevIncr = PltElevRange / elevVal
-        yIncr = picGeoSec.ClientSize.Height / elevVal
+        elevIncr = PltElevRange / ndivY
+        yIncr = picGeoSec.ClientSize.Height / ndivY
         ' Eleven ticks, 0 through 10, so both the top and bottom elevations get a label.
-        For i = 0 To elevVal
+        For i = 0 To ndivY
             elevR = PltMaxElev - i * elevIncr
             lbl = elevR.ToString("####0.0")
             yPixel = yOffset + i * yIncr
@@ -277,7 +277,6 @@ Public Class frmModSec
         Dim g As Graphics = GetGraphicsObject()
         Dim rect As Rectangle
         Dim siz As SizeF, stxt As SizeF
-        Dim szv As Single
         Dim i As Integer, j As Integer
         xN = 0
         ' The first station is drawn at x = 0 because after Sort xpos(1) is the smallest of the
@@ -382,11 +381,9 @@ Public Class frmModSec
             ' The first layer takes its value from vva and the others from vha. Each is scaled by
             ' 1000 and grouped. Example: 1.5 becomes "1,500".
             If i = 1 Then
-                szv = vva(1, i) * 1000
-                Lbl = szv.ToString("##,##0")
+                Lbl = (vva(1, i) * 1000).ToString("##,##0")
             Else
-                szv = vha(1, i) * 1000
-                Lbl = szv.ToString("##,##0")
+                Lbl = (vha(1, i) * 1000).ToString("##,##0")
             End If
             stxt = g.MeasureString(Lbl & Vlbl, TextFont)
             LblX = picGeoSec.ClientSize.Width * ((xmid - MinDist) / DistRange) - stxt.Width / 2
@@ -413,10 +410,10 @@ Public Class frmModSec
         Dim nR As Integer
         Dim v() As PointF, shot As Integer
         Dim xN As Single, xP As Single
-        Dim tP As Single, xX As Single, XXX As Single, tNxt As Single, yN As Single
+        Dim tP As Single, yP As Single, xNxt As Single, yNxt As Single, yN As Single
         Dim LblX As Single, LblY As Single, Lbl As String
         Dim xmid As Single, ymid As Single, sndv As Single
-        Dim NumOfVertDivs As Single, NumOfHoriDivs As Short
+        Dim TickSpacing As Single, NumOfHoriDivs As Short
         Dim DistBWVertDivs As Single, DistBWHoriDivs As Single
         Dim helv18 As New Font("Arial", 14, FontStyle.Bold)
         Dim helv14 As New Font("Arial", 12, FontStyle.Bold)
@@ -426,7 +423,7 @@ Public Class frmModSec
         Dim AxPen As New Pen(Color.Black, 0.01)
         Dim rect As Rectangle
         Dim siz As SizeF, stxt As SizeF
-        Dim azv As Single, bzv As Single, szv As Single, bzv2 As Single
+        Dim azv As Single, bzv As Single, lblWidth As Single, bzv2 As Single
         Dim i As Integer, j As Integer
         NumOfHoriDivs = 10
         DistBWHoriDivs = 0.05
@@ -482,13 +479,13 @@ Public Class frmModSec
         yN = yN + yAxisIN
         'Draw elevation axis
         DistBWVertDivs = PltElevRange / NumOfHoriDivs
-        NumOfVertDivs = yAxisIN / NumOfHoriDivs
+        TickSpacing = yAxisIN / NumOfHoriDivs
         For i = 0 To NumOfHoriDivs
-            Dim brgnd As Single
-            brgnd = PltMaxElev - i * DistBWVertDivs
-            lbl = brgnd.ToString("####0.0")
+            Dim tickVal As Single
+            tickVal = PltMaxElev - i * DistBWVertDivs
+            lbl = tickVal.ToString("####0.0")
             xP = xN
-            tP = yN - yAxisIN + i * NumOfVertDivs
+            tP = yN - yAxisIN + i * TickSpacing
             'Draw small lines for tics
             e.Graphics.DrawLine(AxPen, xP, tP, xP - TickLen, tP)
             'LHS
@@ -505,14 +502,14 @@ Public Class frmModSec
             e.Graphics.DrawString(lbl, helv12, New SolidBrush(Color.Black), azv, bzv)
         Next i
         'Draw elevation label
-        szv = sz.Width
+        lblWidth = sz.Width
         sz = e.Graphics.MeasureString(vstr, helv14)
-        azv = xN - TickLen - szv - sz.Height * 1.5
+        azv = xN - TickLen - lblWidth - sz.Height * 1.5
         bzv = yN - (yAxisIN - sz.Width) / 2
         e.Graphics.TranslateTransform(azv, bzv)
         e.Graphics.RotateTransform(270)
         e.Graphics.DrawString(vstr, helv14, New SolidBrush(Color.Black), 0, 0)
-        azv = xN + xAxisIN + TickLen + szv + sz.Height * 1.5
+        azv = xN + xAxisIN + TickLen + lblWidth + sz.Height * 1.5
         bzv = yN - (yAxisIN + sz.Width) / 2
         e.Graphics.ResetTransform()
         e.Graphics.TranslateTransform(azv, bzv)
@@ -521,13 +518,13 @@ Public Class frmModSec
         e.Graphics.ResetTransform()
         'Draw distance axis
         DistBWHoriDivs = (MaxDist - MinDist) / NumOfHoriDivs
-        NumOfVertDivs = xAxisIN / NumOfHoriDivs
+        TickSpacing = xAxisIN / NumOfHoriDivs
         tP = yN
         For i = 0 To NumOfHoriDivs
-            Dim brgnd As Single
-            brgnd = MinDist + i * DistBWHoriDivs
-            lbl = brgnd.ToString("####0.0")
-            xP = xN + i * NumOfVertDivs
+            Dim tickVal As Single
+            tickVal = MinDist + i * DistBWHoriDivs
+            lbl = tickVal.ToString("####0.0")
+            xP = xN + i * TickSpacing
             e.Graphics.DrawLine(AxPen, xP, tP, xP, tP + TickLen)
             sz = e.Graphics.MeasureString(lbl, helv12)
             azv = xP - sz.Width / 2
@@ -541,62 +538,61 @@ Public Class frmModSec
         'Draw geo-section
         xP = xN
         yN = yN - yAxisIN
-        ' xX and tNxt hold y coordinates, not distances.
-        xX = yN + yAxisIN * (PltMaxElev - ypos(1, 1)) / PltElevRange
+        yP = yN + yAxisIN * (PltMaxElev - ypos(1, 1)) / PltElevRange
         For shot = 2 To pts
-            XXX = xN + xAxisIN * (xpos(shot) - MinDist) / DistRange
-            tNxt = yN + yAxisIN * (PltMaxElev - ypos(shot, 1)) / PltElevRange
-            e.Graphics.DrawLine(New Pen(Color.Brown, 0.02), xP, xX, XXX, tNxt)
-            xP = XXX : xX = tNxt
+            xNxt = xN + xAxisIN * (xpos(shot) - MinDist) / DistRange
+            yNxt = yN + yAxisIN * (PltMaxElev - ypos(shot, 1)) / PltElevRange
+            e.Graphics.DrawLine(New Pen(Color.Brown, 0.02), xP, yP, xNxt, yNxt)
+            xP = xNxt : yP = yNxt
         Next
         ReDim v(2 * pts - 1) 'Draw layers
         For j = 1 To nLay
             If j <> nLay Then
                 nR = 0
                 xP = xN
-                xX = yN + yAxisIN * (PltMaxElev - ypos(1, j)) / PltElevRange
-                v(nR).X = xP : v(nR).Y = xX
+                yP = yN + yAxisIN * (PltMaxElev - ypos(1, j)) / PltElevRange
+                v(nR).X = xP : v(nR).Y = yP
                 For shot = 2 To pts
                     nR = nR + 1
-                    XXX = xN + xAxisIN * ((xpos(shot) - MinDist) / DistRange)
-                    tNxt = yN + yAxisIN * ((PltMaxElev - ypos(shot, j)) / PltElevRange)
-                    v(nR).X = XXX : v(nR).Y = tNxt
+                    xNxt = xN + xAxisIN * ((xpos(shot) - MinDist) / DistRange)
+                    yNxt = yN + yAxisIN * ((PltMaxElev - ypos(shot, j)) / PltElevRange)
+                    v(nR).X = xNxt : v(nR).Y = yNxt
                 Next shot
                 For shot = 1 To pts
                     nR = nR + 1
-                    XXX = xN + xAxisIN * ((xpos(pts - shot + 1) - MinDist) / DistRange)
-                    tNxt = yN + yAxisIN * ((PltMaxElev - ypos(pts - shot + 1, j + 1)) / PltElevRange)
-                    v(nR).X = XXX : v(nR).Y = tNxt
+                    xNxt = xN + xAxisIN * ((xpos(pts - shot + 1) - MinDist) / DistRange)
+                    yNxt = yN + yAxisIN * ((PltMaxElev - ypos(pts - shot + 1, j + 1)) / PltElevRange)
+                    v(nR).X = xNxt : v(nR).Y = yNxt
                 Next shot
                 ' White hatch background to match the paper.
                 e.Graphics.FillPolygon(New HatchBrush(FillDesign(j - 1), Color.Black, Color.White), v)
             ElseIf j = nLay Then
                 ReDim v(pts + 1) : nR = 0
                 xP = xN
-                xX = yN + yAxisIN * ((PltMaxElev - ypos(1, j)) / PltElevRange)
-                v(nR).X = xP : v(nR).Y = xX
+                yP = yN + yAxisIN * ((PltMaxElev - ypos(1, j)) / PltElevRange)
+                v(nR).X = xP : v(nR).Y = yP
                 For shot = 2 To pts
                     nR = nR + 1
-                    XXX = xN + xAxisIN * ((xpos(shot) - MinDist) / DistRange)
-                    tNxt = yN + yAxisIN * ((PltMaxElev - ypos(shot, j)) / PltElevRange)
-                    v(nR).X = XXX : v(nR).Y = tNxt
+                    xNxt = xN + xAxisIN * ((xpos(shot) - MinDist) / DistRange)
+                    yNxt = yN + yAxisIN * ((PltMaxElev - ypos(shot, j)) / PltElevRange)
+                    v(nR).X = xNxt : v(nR).Y = yNxt
                 Next shot
-                XXX = xN + xAxisIN : tNxt = yN + yAxisIN
-                v(nR + 1).X = XXX : v(nR + 1).Y = tNxt
-                XXX = xN : tNxt = yN + yAxisIN
-                v(nR + 2).X = XXX : v(nR + 2).Y = tNxt
+                xNxt = xN + xAxisIN : yNxt = yN + yAxisIN
+                v(nR + 1).X = xNxt : v(nR + 1).Y = yNxt
+                xNxt = xN : yNxt = yN + yAxisIN
+                v(nR + 2).X = xNxt : v(nR + 2).Y = yNxt
                 e.Graphics.FillPolygon(New HatchBrush(FillDesign(j - 1), Color.Black, Color.White), v)
             End If
         Next j
         'Draw interface lines
         For j = 2 To nLay
             xP = xN
-            xX = yN + yAxisIN * (PltMaxElev - ypos(1, j)) / PltElevRange
+            yP = yN + yAxisIN * (PltMaxElev - ypos(1, j)) / PltElevRange
             For shot = 2 To pts
-                XXX = xN + xAxisIN * (xpos(shot) - MinDist) / DistRange
-                tNxt = yN + yAxisIN * (PltMaxElev - ypos(shot, j)) / PltElevRange
-                e.Graphics.DrawLine(AxPen, xP, xX, XXX, tNxt)
-                xP = XXX : xX = tNxt
+                xNxt = xN + xAxisIN * (xpos(shot) - MinDist) / DistRange
+                yNxt = yN + yAxisIN * (PltMaxElev - ypos(shot, j)) / PltElevRange
+                e.Graphics.DrawLine(AxPen, xP, yP, xNxt, yNxt)
+                xP = xNxt : yP = yNxt
             Next
         Next j
         'Draw velocities
@@ -643,7 +639,7 @@ Public Class frmModSec
             Exit Sub
         End If
         yN = yN + yAxisIN
-        Dim lblhtlarge As Single = 5.5, TtlFont, TextFont2 As Font, rowht As Single
+        Dim BoxWidth As Single = 5.5, TtlFont, TextFont2 As Font, rowht As Single
         TtlFont = New Font("Arial", 10, FontStyle.Regular)
         sz = e.Graphics.MeasureString("O", TtlFont)
         rowht = sz.Height * 1.2
@@ -655,7 +651,7 @@ Public Class frmModSec
         End If
         ' The summary box is 5.5 inches wide, centred in the printable width, and starts one inch
         ' below the axes.
-        xN = LeftM + (xAxLen - lblhtlarge) / 2
+        xN = LeftM + (xAxLen - BoxWidth) / 2
         LblX = xN + 0.15
         LblY = yN + rowht
         ' Trimmed length above 63 guarantees the untrimmed string is long enough for Substring(0,
@@ -701,7 +697,7 @@ Public Class frmModSec
         TextFont2 = New Font("Arial", 10, FontStyle.Underline)
         sz = e.Graphics.MeasureString(LblTxt, TtlFont)
         ' The column header is centred in the box, and every row is positioned from the same LblX.
-        LblX = xN + (lblhtlarge - sz.Width) / 2
+        LblX = xN + (BoxWidth - sz.Width) / 2
         e.Graphics.DrawString(LblTxt, TextFont2, New SolidBrush(Color.Black), LblX, LblY)
         For i = 1 To nSprds
             LblY = LblY + rowht
@@ -712,7 +708,7 @@ Public Class frmModSec
         Next i
         LblY = LblY + rowht
         ' The box height follows the last row, so it grows with the number of spreads.
-        e.Graphics.DrawRectangle(AxPen, xN, yN, lblhtlarge, LblY - yN)
+        e.Graphics.DrawRectangle(AxPen, xN, yN, BoxWidth, LblY - yN)
         AxPen.Dispose()
         TtlFont.Dispose()
         TextFont2.Dispose()
@@ -835,8 +831,7 @@ Public Class frmModSec
         Dim replaced As Image = picGeoSec.Image
         picGeoSec.Image = image
         If replaced IsNot Nothing Then replaced.Dispose()
-        Dim g As Graphics = Graphics.FromImage(image)
-        GetGraphicsObject = g
+        GetGraphicsObject = Graphics.FromImage(image)
     End Function
     ''' <summary>
     ''' HasMorePages is never set, so the job prints one page.

@@ -90,7 +90,7 @@ Public Class frmRegResults
         Dim ColHdrFont As New Font("Arial", 12, FontStyle.Underline)
         Dim DataFont As New Font("Arial", 10, FontStyle.Regular)
         Dim X As Single, Y As Single
-        Dim wcol As Single, tw As Single
+        Dim wcol As Single, MarginBottom As Single
         Dim sliceHt As Single
         Dim SprdNum As Short, ShotNum As Short
         Dim Lay As Short
@@ -99,17 +99,17 @@ Public Class frmRegResults
         MarginX = 1
         X = 1
         MarginY = 1
-        tw = 1
+        MarginBottom = 1
         ' With inch units, every X and Y below is in inches, while PaperSize is in hundredths of
         ' an inch, hence the /100.
         e.Graphics.PageUnit = GraphicsUnit.Inch
         e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
         PrintDoc.DefaultPageSettings.Landscape = False
         With PrintDoc.DefaultPageSettings.PaperSize
-            ' X and tw serve here as the right and bottom margins before X becomes a drawing
+            ' X and MarginBottom serve here as the right and bottom margins before X becomes a drawing
             ' position; Letter (850 wide) gives 8.5 - 1 - 1 = 6.5 in.
             PW = (.Width / 100) - MarginX - X
-            PH = (.Height / 100) - MarginY - tw
+            PH = (.Height / 100) - MarginY - MarginBottom
         End With
         PrintTxt = "Results of Regression Analysis"
         Dim SzHdr As SizeF = e.Graphics.MeasureString(PrintTxt, HdrFont)
