@@ -3,12 +3,6 @@
 Imports System.Collections.Generic
 Imports System.ComponentModel
 
-Namespace FarPoint.Win.Spread.Model
-    ''' <summary>Holds nothing: SRIM only imports this namespace.</summary>
-    Public Module Models
-    End Module
-End Namespace
-
 Namespace FarPoint.Win.Spread
 
     Public Enum ScrollBarPolicy
