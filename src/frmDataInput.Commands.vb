@@ -1,9 +1,5 @@
 Partial Public Class frmDataInput
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     ''' <summary>
     ''' Checks the page-one counts in a fixed order and shows only the first failing check. The
     ''' allowed ranges are spreads 1-5, shot points 1-7, geophones 1-48 and layers 1-5.

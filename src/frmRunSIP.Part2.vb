@@ -45,7 +45,7 @@ Partial Public Class frmRunSIP
         Dim az As Single
         Dim aq As Single
         Dim cs As Single
-        Dim as_Renamed As Single
+        Dim vvcos As Single
         Dim bk As Single
         Dim bm As Single
         Dim tsum As Single
@@ -296,11 +296,11 @@ loop1:
                 End If
 
                 ' With vv 0.6 and hv 1.0: rad 0.8, tansg 0.75 (tangent of the critical angle),
-                ' vocosg 0.75 = vv / cos, as_Renamed 0.48 = vv * cos.
+                ' vocosg 0.75 = vv / cos, vvcos 0.48 = vv * cos.
                 rad = Math.Sqrt(hv ^ 2 - vv ^ 2)
                 tansg = vv / rad
                 vocosg = tansg * hv
-                as_Renamed = vv * rad / hv
+                vvcos = vv * rad / hv
                 be = hv * ak
 
                 'get the appropriate start points
@@ -370,7 +370,7 @@ loop1:
                     'compute the new arrival times and velocities at the real spread
 
                     z = t * vocosg
-                    ts = z / as_Renamed
+                    ts = z / vvcos
                     az = z * tansg
 
                     ' ah is z scaled by sqrt(1 + tansg^2) with z's sign kept; z 2 and tansg 0.75
