@@ -1557,7 +1557,7 @@ Public Class frmPlotTD
         Dim AxisTitleFont As New Font("Arial", 12, FontStyle.Bold)
         Dim LabelFont As New Font("Arial", 10, FontStyle.Bold)
         Dim TickLen As Single = 0.05
-        Dim TopMarg, LeftMarg, BottomMarg, RightMarg As Single
+        Dim TopMarg, LeftMarg, RightMarg As Single
         Dim PgWidth, Xorig, Yorig As Single
         Dim i As Integer
         Dim str As String
@@ -1580,7 +1580,7 @@ Public Class frmPlotTD
         ' 850 gives 8.5 − 2 = 6.5 usable inches in portrait.
         If PrintDoc.DefaultPageSettings.Landscape = False Then
             LeftMarg = 1 : RightMarg = 1
-            TopMarg = 1 : BottomMarg = 1
+            TopMarg = 1
             PgWidth = CType(PrintDoc.DefaultPageSettings.PaperSize.Width / 100 - LeftMarg - RightMarg, Single)
             xAxisIN = 5 : yAxisIN = 3.5
             WriteReport = True
@@ -1588,7 +1588,6 @@ Public Class frmPlotTD
             LeftMarg = CType(PrintDoc.DefaultPageSettings.Margins.Left / 100, Single)
             RightMarg = CType(PrintDoc.DefaultPageSettings.Margins.Right / 100, Single)
             TopMarg = CType(PrintDoc.DefaultPageSettings.Margins.Top / 100, Single)
-            BottomMarg = CType(PrintDoc.DefaultPageSettings.Margins.Bottom / 100, Single)
             ' PaperSize describes the sheet upright, so width and height swap in landscape.
             PgWidth = CType(PrintDoc.DefaultPageSettings.PaperSize.Height / 100 - LeftMarg - RightMarg, Single)
             WriteReport = False

@@ -883,13 +883,12 @@ loop1:
                     If xsp(j, m) <= xsp(i, m) Or kr(i, m) = 0 Or kl(j, m) = 0 Then Continue For
                     kends(L, m, i, kr(i, m), kl(j, m), k1, k2)
                     If k1 = 0 Then Continue For
-                    n = 0 : sumA = 0 : sumB = 0
+                    n = 0 : sumA = 0
                     For k = k1 To k2
                         If lg(k, i, m) = L And lg(k, j, m) = L Then
                             dx(k) = Math.Abs(d(k, i, m)) - Math.Abs(d(k, j, m))
                             dt(k) = ta(k, i, m) - ta(k, j, m)
                             sumA = sumA + dx(k)
-                            sumB = sumB + dt(k)
                             n = n + 1
                         End If
                     Next k
